@@ -101,19 +101,19 @@ Partial Public Class Arrendamiento
             ' Credentials are picked by the upper-cased RECEPTOR name. Any name not listed here
             ' falls through to the pruebasWS account.
             Select Case RECEPTOR.ToUpper
-                Case "CLIENTE UNO"
+                Case "MARIA LOPEZ"
                     accesos.usuario = "USUARIO_1"
                     accesos.password = "PASSWORD_1"
-                Case "CLIENTE DOS"
+                Case "JUAN LOPEZ"
                     accesos.usuario = "USUARIO_2"
                     accesos.password = "PASSWORD_2"
-                Case "CLIENTE TRES"
+                Case "LUIS LOPEZ"
                     accesos.usuario = "USUARIO_3"
                     accesos.password = "PASSWORD_3"
-                Case "CLIENTE CUATRO"
+                Case "OBRAS DEL VALLE"
                     accesos.usuario = "USUARIO_4"
                     accesos.password = "PASSWORD_4"
-                Case "CLIENTE CINCO"
+                Case "BIENES RAICES MIRADOR"
                     accesos.usuario = "USUARIO_5"
                     accesos.password = "PASSWORD_5"
                 Case Else

@@ -236,15 +236,15 @@ ImprimePDF:
                     Using frm As New FormReportes
                         ' If the receptor matches none of these cases, tipo_reporte is left unset.
                         Select Case Globales.RECEPTOR
-                            Case "ANA RUIZ"
+                            Case "MARIA LOPEZ"
                                 frm.tipo_reporte = "FacturaHP"
-                            Case "LUIS RUIZ"
+                            Case "JUAN LOPEZ"
                                 frm.tipo_reporte = "FacturaPP"
-                            Case "JORGE RUIZ"
+                            Case "LUIS LOPEZ"
                                 frm.tipo_reporte = "FacturaEP"
-                            Case "CONSTRUCTORA NORTE"
+                            Case "OBRAS DEL VALLE"
                                 frm.tipo_reporte = "FacturaGALDATOR"
-                            Case "INMOBILIARIA COSTA RUIZ"
+                            Case "BIENES RAICES MIRADOR"
                                 frm.tipo_reporte = "FacturaIslaP"
                         End Select
                         frm.seriefac = facturaSAT.serie_factura

@@ -14,28 +14,28 @@ Partial Public Class Arrendamiento
     Sub setConexion(ByVal sucursal As String)
 
         Select Case sucursal.ToUpper
-            Case "ANA TORRES"
+            Case "MARIA LOPEZ"
 
                 SERVER = "servidor-at.example"
                 BASE_DATOS = "ArrendamientoAT"
-                RECEPTOR = "ANA TORRES"
-            Case "LUIS MORALES"
+                RECEPTOR = "MARIA LOPEZ"
+            Case "JUAN LOPEZ"
 
                 SERVER = "servidor-lm.example"
                 BASE_DATOS = "ArrendamientoLM"
-                RECEPTOR = "LUIS MORALES"
-            Case "JORGE RAMOS"
+                RECEPTOR = "JUAN LOPEZ"
+            Case "LUIS LOPEZ"
                 SERVER = "servidor-jr.example"
                 BASE_DATOS = "ArrendamientoJR"
-                RECEPTOR = "JORGE RAMOS"
-            Case "DESARROLLOS DEMO"
+                RECEPTOR = "LUIS LOPEZ"
+            Case "OBRAS DEL VALLE"
                 SERVER = "servidor-dd.example"
                 BASE_DATOS = "DESARROLLOS_DEMO"
-                RECEPTOR = "DESARROLLOS DEMO"
-            Case "BIENES RAICES MUESTRA"
+                RECEPTOR = "OBRAS DEL VALLE"
+            Case "BIENES RAICES MIRADOR"
                 SERVER = "servidor-brm.example"
                 BASE_DATOS = "BienesRaicesBRM"
-                RECEPTOR = "BIENES RAICES MUESTRA"
+                RECEPTOR = "BIENES RAICES MIRADOR"
             Case Else
                 SERVER = "GENERICO"
         End Select

@@ -24,15 +24,15 @@ Public Class FormCatalogoFacturas
             ' Invoice type follows the current RECEPTOR, not the row; any recipient not listed
             ' leaves tipo_factura unassigned here.
             Select Case RECEPTOR.ToUpper
-                Case "ANA ROBLES"
+                Case "MARIA LOPEZ"
                     factura.tipo_factura = 1
-                Case "JORGE ROBLES"
+                Case "JUAN LOPEZ"
                     factura.tipo_factura = 1
-                Case "LUIS ROBLES"
+                Case "LUIS LOPEZ"
                     factura.tipo_factura = 1
-                Case "EMPRESA EJEMPLO"
+                Case "OBRAS DEL VALLE"
                     factura.tipo_factura = 2
-                Case "GRUPO MUESTRA"
+                Case "BIENES RAICES MIRADOR"
                     factura.tipo_factura = 2
             End Select
             objArrendamiento.ReimprimeFactura(factura)

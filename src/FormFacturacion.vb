@@ -28,7 +28,7 @@ Public Class FormFacturacion
         objArrendamiento.ComboBoxSerieFacturas(dropSerie)
         ' For this receptor the property combo stays empty and disabled, ValidaCampos skips it and
         ' the Enter chain jumps past it. Keep all three tests on the same value.
-        If Not Globales.RECEPTOR = "OBRAS DELTA" Then
+        If Not Globales.RECEPTOR = "OBRAS DEL VALLE" Then
             objArrendamiento.ComboBoxInmueble(dropInmueble)
             dropInmueble.Enabled = True
         Else
@@ -86,7 +86,7 @@ Public Class FormFacturacion
     End Sub
     Private Sub dropFormaPago_KeyDown(sender As Object, e As KeyEventArgs) Handles dropMetodoPago.KeyDown
         If e.KeyCode = Keys.Enter Then
-            If Globales.RECEPTOR = "OBRAS DELTA" Then
+            If Globales.RECEPTOR = "OBRAS DEL VALLE" Then
                 dropMoneda.Focus()
             Else
                 dropInmueble.Focus()
@@ -361,7 +361,7 @@ Public Class FormFacturacion
                 ' A receptor outside both lists leaves tipo_factura at its default.
                 If Globales.RECEPTOR = "MARIA LOPEZ" Or Globales.RECEPTOR = "JUAN LOPEZ" Or Globales.RECEPTOR = "LUIS LOPEZ" Then
                     objFacturaSAT.tipo_factura = 1
-                ElseIf Globales.RECEPTOR = "OBRAS DELTA" Or Globales.RECEPTOR = "BIENES RAICES NORTE" Then
+                ElseIf Globales.RECEPTOR = "OBRAS DEL VALLE" Or Globales.RECEPTOR = "BIENES RAICES MIRADOR" Then
                     objFacturaSAT.tipo_factura = 2
                 End If
                 objFacturaSAT.tipo_documento = 1
@@ -429,8 +429,8 @@ Public Class FormFacturacion
                                     Case "MARIA LOPEZ" : FormReportes.tipo_reporte = "FacturaHP"
                                     Case "JUAN LOPEZ" : FormReportes.tipo_reporte = "FacturaPP"
                                     Case "LUIS LOPEZ" : FormReportes.tipo_reporte = "FacturaEP"
-                                    Case "OBRAS DELTA" : FormReportes.tipo_reporte = "FacturaGALDATOR"
-                                    Case "BIENES RAICES NORTE" : FormReportes.tipo_reporte = "FacturaIslaP"
+                                    Case "OBRAS DEL VALLE" : FormReportes.tipo_reporte = "FacturaGALDATOR"
+                                    Case "BIENES RAICES MIRADOR" : FormReportes.tipo_reporte = "FacturaIslaP"
                                 End Select
                                 FormReportes.seriefac = objFacturaSAT.serie_factura
                                 FormReportes.foliofac = objFacturaSAT.folio_factura
@@ -438,6 +438,7 @@ Public Class FormFacturacion
                                 FormReportes.ShowDialog()
 
                             End Using
+                            objArrendamiento.EnvioCorreoDeFacturas(objFacturaSAT.IdFacturaSat)
                             Exit Do
                         Else
                             Using FormMsgBox As New FormMsgBox
@@ -569,7 +570,7 @@ Public Class FormFacturacion
                 End Using
             End Using
         End If
-        If Not Globales.RECEPTOR = "OBRAS DELTA" Then
+        If Not Globales.RECEPTOR = "OBRAS DEL VALLE" Then
             If dropInmueble.SelectedIndex = -1 Then
                 ValidaCampos = False
                 myLinearGradientBrush = Color.Red

@@ -241,7 +241,7 @@ Public Class FormPrincipal
 
 
         ' The comparison is exact and case-sensitive. Only that value is refused.
-        If Not RECEPTOR = "EMPRESA MUESTRA" Then
+        If Not RECEPTOR = "OBRAS DEL VALLE" Then
             LblModulo.Text = "Inmuebles"
             Me.OpenFormulario(Of FormInmueble)()
         Else

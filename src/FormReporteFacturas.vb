@@ -48,15 +48,15 @@ Public Class FormReporteFacturas
                 ' The report name depends on RECEPTOR, one variant per issuing entity; if RECEPTOR
                 ' matches no case, tipo_reporte is not assigned here.
                 Select Case RECEPTOR
-                    Case "ANA TORRES"
+                    Case "MARIA LOPEZ"
                         frmReportes.tipo_reporte = "PeriodoHP"
-                    Case "LUIS TORRES"
+                    Case "JUAN LOPEZ"
                         frmReportes.tipo_reporte = "PeriodoPP"
-                    Case "JORGE TORRES"
+                    Case "LUIS LOPEZ"
                         frmReportes.tipo_reporte = "PeriodoEP"
-                    Case "EDIFICADORA NORTE"
+                    Case "OBRAS DEL VALLE"
                         frmReportes.tipo_reporte = "PeriodoGALDATOR"
-                    Case "BIENES RAICES DEL MAR"
+                    Case "BIENES RAICES MIRADOR"
                         frmReportes.tipo_reporte = "PeriodoIP"
                 End Select
 
@@ -70,15 +70,15 @@ Public Class FormReporteFacturas
                 ' passing an empty SelectedValue to CInt.
                 If dropCliente.SelectedIndex <> -1 Then
                     Select Case RECEPTOR
-                        Case "ANA TORRES"
+                        Case "MARIA LOPEZ"
                             frmReportes.tipo_reporte = "ClienteHP"
-                        Case "LUIS TORRES"
+                        Case "JUAN LOPEZ"
                             frmReportes.tipo_reporte = "ClientePP"
-                        Case "JORGE TORRES"
+                        Case "LUIS LOPEZ"
                             frmReportes.tipo_reporte = "ClienteEP"
-                        Case "EDIFICADORA NORTE"
+                        Case "OBRAS DEL VALLE"
                             frmReportes.tipo_reporte = "ClienteGALDATOR"
-                        Case "BIENES RAICES DEL MAR"
+                        Case "BIENES RAICES MIRADOR"
                             frmReportes.tipo_reporte = "ClienteIP"
                     End Select
                     frmReportes.fechaI = dFechaI.Value.Date
