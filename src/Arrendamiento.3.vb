@@ -148,7 +148,7 @@ Partial Public Class Arrendamiento
                     ' consecutive entries run together.
                     pathString = "C:\XML\Reportes\" & "Logs_" & (Date.Now.Date.ToString("dd_MM_yyyy")) & ".txt"
 
-                    Dim escribir As IO.StreamWriter = IO.File.AppendText(pathString)
+                    Dim escribir As StreamWriter = File.AppendText(pathString)
 
                     escribir.Write(timbrar.acuseCFDI.error)
                     escribir.Flush()
@@ -186,7 +186,7 @@ Partial Public Class Arrendamiento
             End If
             pathString = "C:\XML\Reportes\" & "Logs_" & (Date.Now.Date.ToString("dd_MM_yyyy")) & ".txt"
 
-            Dim escribir As IO.StreamWriter = IO.File.AppendText(pathString)
+            Dim escribir As StreamWriter = File.AppendText(pathString)
 
             escribir.Write(result)
             escribir.Flush()

@@ -207,7 +207,7 @@ Partial Public Class Arrendamiento
 
 
                     Using smtp = New SmtpClient
-                        smtp.Connect(Host, Puerto, SecureSocketOptions.Auto)
+                        smtp.Connect(Host, CInt(Puerto), SecureSocketOptions.Auto)
                         smtp.AuthenticationMechanisms.Remove("XOAUTH2")
                         smtp.Authenticate(UserName, Password)
                         smtp.Send(message)

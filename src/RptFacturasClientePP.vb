@@ -1,0 +1,42 @@
+Option Strict On
+Option Explicit On
+
+Imports CrystalDecisions.CrystalReports.Engine
+
+''' <summary>
+''' Typed wrapper over the layout RptFacturasClientePP.rpt, named by ResourceName.
+''' </summary>
+Public Class RptFacturasClientePP
+  Inherits ReportClass
+
+  Public Sub New()
+  End Sub
+
+  Public Overrides Property ResourceName() As String
+    Get
+      Return "RptFacturasClientePP.rpt"
+    End Get
+    Set(ByVal value As String)
+      ' Do nothing
+    End Set
+  End Property
+
+  Public Overrides Property NewGenerator() As Boolean
+    Get
+      Return True
+    End Get
+    Set(ByVal value As Boolean)
+      ' Do nothing
+    End Set
+  End Property
+
+  Public Overrides Property FullResourceName() As String
+    Get
+      Return "Arrendamiento.RptFacturasClientePP.rpt"
+    End Get
+    Set(ByVal value As String)
+      ' Do nothing
+    End Set
+  End Property
+
+End Class
