@@ -103,8 +103,8 @@ Namespace TimbradorPruebas
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")>  _
     Public Class WSTimbradoCFDIClient
-        Inherits System.ServiceModel.ClientBase(Of Arrendamiento.TimbradorPruebas.WSTimbradoCFDI)
-        Implements Arrendamiento.TimbradorPruebas.WSTimbradoCFDI
+        Inherits System.ServiceModel.ClientBase(Of Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI)
+        Implements Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI
         
         ''' <summary>
         ''' Reads the endpoint from the application config and fails if the config does not declare
@@ -146,7 +146,7 @@ Namespace TimbradorPruebas
         ''' response. The public overload below is the one meant for callers.
         ''' </summary>
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function Cancelacion_1(ByVal request As Arrendamiento.TimbradorPruebas.Cancelacion_1Request) As Arrendamiento.TimbradorPruebas.Cancelacion_1Response Implements Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.Cancelacion_1
+        Function Cancelacion_1(ByVal request As Global.Arrendamiento.TimbradorPruebas.Cancelacion_1Request) As Global.Arrendamiento.TimbradorPruebas.Cancelacion_1Response Implements Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.Cancelacion_1
             Return MyBase.Channel.Cancelacion_1(request)
         End Function
         
@@ -154,8 +154,8 @@ Namespace TimbradorPruebas
         ''' Sends the issuer key pair and its password with each call, then returns only the inner
         ''' cancellation result.
         ''' </summary>
-        Public Function Cancelacion_1(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal publicKey() As Byte, ByVal privateKey() As Byte, ByVal password As String, ByVal accesos As Arrendamiento.TimbradorPruebas.accesos) As Arrendamiento.TimbradorPruebas.wsCancelacionResponse
-            Dim inValue As Arrendamiento.TimbradorPruebas.Cancelacion_1Request = New Arrendamiento.TimbradorPruebas.Cancelacion_1Request()
+        Public Function Cancelacion_1(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal publicKey() As Byte, ByVal privateKey() As Byte, ByVal password As String, ByVal accesos As Global.Arrendamiento.TimbradorPruebas.accesos) As Global.Arrendamiento.TimbradorPruebas.wsCancelacionResponse
+            Dim inValue As Global.Arrendamiento.TimbradorPruebas.Cancelacion_1Request = New Global.Arrendamiento.TimbradorPruebas.Cancelacion_1Request()
             inValue.rfcEmisor = rfcEmisor
             inValue.fecha = fecha
             inValue.folios = folios
@@ -165,14 +165,14 @@ Namespace TimbradorPruebas
             inValue.accesos = accesos
             ' Me is cast to the contract so the call reaches the explicit member above rather than
             ' this overload.
-            Dim retVal As Arrendamiento.TimbradorPruebas.Cancelacion_1Response = CType(Me, Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).Cancelacion_1(inValue)
+            Dim retVal As Global.Arrendamiento.TimbradorPruebas.Cancelacion_1Response = CType(Me, Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).Cancelacion_1(inValue)
             ' Brackets are needed because return is a keyword. The value is whatever the reply
             ' held, including Nothing.
             Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function Cancelacion_1Async(ByVal request As Arrendamiento.TimbradorPruebas.Cancelacion_1Request) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorPruebas.Cancelacion_1Response) Implements Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.Cancelacion_1Async
+        Function Cancelacion_1Async(ByVal request As Global.Arrendamiento.TimbradorPruebas.Cancelacion_1Request) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorPruebas.Cancelacion_1Response) Implements Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.Cancelacion_1Async
             Return MyBase.Channel.Cancelacion_1Async(request)
         End Function
         
@@ -180,8 +180,8 @@ Namespace TimbradorPruebas
         ''' Unlike the synchronous overload, this returns the whole response wrapper, so callers
         ''' read .return from the completed task.
         ''' </summary>
-        Public Function Cancelacion_1Async(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal publicKey() As Byte, ByVal privateKey() As Byte, ByVal password As String, ByVal accesos As Arrendamiento.TimbradorPruebas.accesos) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorPruebas.Cancelacion_1Response)
-            Dim inValue As Arrendamiento.TimbradorPruebas.Cancelacion_1Request = New Arrendamiento.TimbradorPruebas.Cancelacion_1Request()
+        Public Function Cancelacion_1Async(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal publicKey() As Byte, ByVal privateKey() As Byte, ByVal password As String, ByVal accesos As Global.Arrendamiento.TimbradorPruebas.accesos) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorPruebas.Cancelacion_1Response)
+            Dim inValue As Global.Arrendamiento.TimbradorPruebas.Cancelacion_1Request = New Global.Arrendamiento.TimbradorPruebas.Cancelacion_1Request()
             inValue.rfcEmisor = rfcEmisor
             inValue.fecha = fecha
             inValue.folios = folios
@@ -189,11 +189,11 @@ Namespace TimbradorPruebas
             inValue.privateKey = privateKey
             inValue.password = password
             inValue.accesos = accesos
-            Return CType(Me, Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).Cancelacion_1Async(inValue)
+            Return CType(Me, Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).Cancelacion_1Async(inValue)
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function Cancelacion_2(ByVal request As Arrendamiento.TimbradorPruebas.Cancelacion_2Request) As Arrendamiento.TimbradorPruebas.Cancelacion_2Response Implements Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.Cancelacion_2
+        Function Cancelacion_2(ByVal request As Global.Arrendamiento.TimbradorPruebas.Cancelacion_2Request) As Global.Arrendamiento.TimbradorPruebas.Cancelacion_2Response Implements Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.Cancelacion_2
             Return MyBase.Channel.Cancelacion_2(request)
         End Function
         
@@ -201,34 +201,34 @@ Namespace TimbradorPruebas
         ''' Same as Cancelacion_1, except that a SignatureType value takes the place of the key
         ''' bytes and password.
         ''' </summary>
-        Public Function Cancelacion_2(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal signatureType As Arrendamiento.TimbradorPruebas.SignatureType, ByVal accesos As Arrendamiento.TimbradorPruebas.accesos) As Arrendamiento.TimbradorPruebas.wsCancelacionResponse
-            Dim inValue As Arrendamiento.TimbradorPruebas.Cancelacion_2Request = New Arrendamiento.TimbradorPruebas.Cancelacion_2Request()
+        Public Function Cancelacion_2(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal signatureType As Global.Arrendamiento.TimbradorPruebas.SignatureType, ByVal accesos As Global.Arrendamiento.TimbradorPruebas.accesos) As Global.Arrendamiento.TimbradorPruebas.wsCancelacionResponse
+            Dim inValue As Global.Arrendamiento.TimbradorPruebas.Cancelacion_2Request = New Global.Arrendamiento.TimbradorPruebas.Cancelacion_2Request()
             inValue.rfcEmisor = rfcEmisor
             inValue.fecha = fecha
             inValue.folios = folios
             inValue.signatureType = signatureType
             inValue.accesos = accesos
-            Dim retVal As Arrendamiento.TimbradorPruebas.Cancelacion_2Response = CType(Me, Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).Cancelacion_2(inValue)
+            Dim retVal As Global.Arrendamiento.TimbradorPruebas.Cancelacion_2Response = CType(Me, Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).Cancelacion_2(inValue)
             Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function Cancelacion_2Async(ByVal request As Arrendamiento.TimbradorPruebas.Cancelacion_2Request) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorPruebas.Cancelacion_2Response) Implements Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.Cancelacion_2Async
+        Function Cancelacion_2Async(ByVal request As Global.Arrendamiento.TimbradorPruebas.Cancelacion_2Request) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorPruebas.Cancelacion_2Response) Implements Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.Cancelacion_2Async
             Return MyBase.Channel.Cancelacion_2Async(request)
         End Function
         
-        Public Function Cancelacion_2Async(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal signatureType As Arrendamiento.TimbradorPruebas.SignatureType, ByVal accesos As Arrendamiento.TimbradorPruebas.accesos) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorPruebas.Cancelacion_2Response)
-            Dim inValue As Arrendamiento.TimbradorPruebas.Cancelacion_2Request = New Arrendamiento.TimbradorPruebas.Cancelacion_2Request()
+        Public Function Cancelacion_2Async(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal signatureType As Global.Arrendamiento.TimbradorPruebas.SignatureType, ByVal accesos As Global.Arrendamiento.TimbradorPruebas.accesos) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorPruebas.Cancelacion_2Response)
+            Dim inValue As Global.Arrendamiento.TimbradorPruebas.Cancelacion_2Request = New Global.Arrendamiento.TimbradorPruebas.Cancelacion_2Request()
             inValue.rfcEmisor = rfcEmisor
             inValue.fecha = fecha
             inValue.folios = folios
             inValue.signatureType = signatureType
             inValue.accesos = accesos
-            Return CType(Me, Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).Cancelacion_2Async(inValue)
+            Return CType(Me, Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).Cancelacion_2Async(inValue)
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function TimbrarZip(ByVal request As Arrendamiento.TimbradorPruebas.TimbrarZipRequest) As Arrendamiento.TimbradorPruebas.TimbrarZipResponse Implements Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.TimbrarZip
+        Function TimbrarZip(ByVal request As Global.Arrendamiento.TimbradorPruebas.TimbrarZipRequest) As Global.Arrendamiento.TimbradorPruebas.TimbrarZipResponse Implements Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.TimbrarZip
             Return MyBase.Channel.TimbrarZip(request)
         End Function
         
@@ -236,11 +236,11 @@ Namespace TimbradorPruebas
         ''' The zip is sent as raw bytes. The stamped result is the return value, and the reception
         ''' receipt comes back through acuse.
         ''' </summary>
-        Public Function TimbrarZip(ByVal accesos As Arrendamiento.TimbradorPruebas.accesos, ByVal zip() As Byte, ByRef acuse As Arrendamiento.TimbradorPruebas.acuseRecepcionZip) As Byte()
-            Dim inValue As Arrendamiento.TimbradorPruebas.TimbrarZipRequest = New Arrendamiento.TimbradorPruebas.TimbrarZipRequest()
+        Public Function TimbrarZip(ByVal accesos As Global.Arrendamiento.TimbradorPruebas.accesos, ByVal zip() As Byte, ByRef acuse As Global.Arrendamiento.TimbradorPruebas.acuseRecepcionZip) As Byte()
+            Dim inValue As Global.Arrendamiento.TimbradorPruebas.TimbrarZipRequest = New Global.Arrendamiento.TimbradorPruebas.TimbrarZipRequest()
             inValue.accesos = accesos
             inValue.zip = zip
-            Dim retVal As Arrendamiento.TimbradorPruebas.TimbrarZipResponse = CType(Me, Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).TimbrarZip(inValue)
+            Dim retVal As Global.Arrendamiento.TimbradorPruebas.TimbrarZipResponse = CType(Me, Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).TimbrarZip(inValue)
             ' acuse is assigned only after the call returns; if the call throws, the caller's
             ' variable keeps its previous value.
             acuse = retVal.acuse
@@ -251,12 +251,12 @@ Namespace TimbradorPruebas
         ''' This is the only asynchronous entry point for zips, so callers build the request and
         ''' read acuse and return from the response themselves.
         ''' </summary>
-        Public Function TimbrarZipAsync(ByVal request As Arrendamiento.TimbradorPruebas.TimbrarZipRequest) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorPruebas.TimbrarZipResponse) Implements Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.TimbrarZipAsync
+        Public Function TimbrarZipAsync(ByVal request As Global.Arrendamiento.TimbradorPruebas.TimbrarZipRequest) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorPruebas.TimbrarZipResponse) Implements Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.TimbrarZipAsync
             Return MyBase.Channel.TimbrarZipAsync(request)
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function TimbrarCFDI(ByVal request As Arrendamiento.TimbradorPruebas.TimbrarCFDIRequest) As Arrendamiento.TimbradorPruebas.TimbrarCFDIResponse Implements Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.TimbrarCFDI
+        Function TimbrarCFDI(ByVal request As Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIRequest) As Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIResponse Implements Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.TimbrarCFDI
             Return MyBase.Channel.TimbrarCFDI(request)
         End Function
         
@@ -264,28 +264,28 @@ Namespace TimbradorPruebas
         ''' comprobante is the invoice XML as a string. The result is the acuseCFDI receipt taken
         ''' out of the response.
         ''' </summary>
-        Public Function TimbrarCFDI(ByVal accesos As Arrendamiento.TimbradorPruebas.accesos, ByVal comprobante As String) As Arrendamiento.TimbradorPruebas.acuseCFDI
-            Dim inValue As Arrendamiento.TimbradorPruebas.TimbrarCFDIRequest = New Arrendamiento.TimbradorPruebas.TimbrarCFDIRequest()
+        Public Function TimbrarCFDI(ByVal accesos As Global.Arrendamiento.TimbradorPruebas.accesos, ByVal comprobante As String) As Global.Arrendamiento.TimbradorPruebas.acuseCFDI
+            Dim inValue As Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIRequest = New Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIRequest()
             inValue.accesos = accesos
             inValue.comprobante = comprobante
-            Dim retVal As Arrendamiento.TimbradorPruebas.TimbrarCFDIResponse = CType(Me, Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).TimbrarCFDI(inValue)
+            Dim retVal As Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIResponse = CType(Me, Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).TimbrarCFDI(inValue)
             Return retVal.acuseCFDI
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function TimbrarCFDIAsync(ByVal request As Arrendamiento.TimbradorPruebas.TimbrarCFDIRequest) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorPruebas.TimbrarCFDIResponse) Implements Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.TimbrarCFDIAsync
+        Function TimbrarCFDIAsync(ByVal request As Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIRequest) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIResponse) Implements Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.TimbrarCFDIAsync
             Return MyBase.Channel.TimbrarCFDIAsync(request)
         End Function
         
-        Public Function TimbrarCFDIAsync(ByVal accesos As Arrendamiento.TimbradorPruebas.accesos, ByVal comprobante As String) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorPruebas.TimbrarCFDIResponse)
-            Dim inValue As Arrendamiento.TimbradorPruebas.TimbrarCFDIRequest = New Arrendamiento.TimbradorPruebas.TimbrarCFDIRequest()
+        Public Function TimbrarCFDIAsync(ByVal accesos As Global.Arrendamiento.TimbradorPruebas.accesos, ByVal comprobante As String) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIResponse)
+            Dim inValue As Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIRequest = New Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIRequest()
             inValue.accesos = accesos
             inValue.comprobante = comprobante
-            Return CType(Me, Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).TimbrarCFDIAsync(inValue)
+            Return CType(Me, Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).TimbrarCFDIAsync(inValue)
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function TimbrarCFDIV2(ByVal request As Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Request) As Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Response Implements Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.TimbrarCFDIV2
+        Function TimbrarCFDIV2(ByVal request As Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Request) As Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Response Implements Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.TimbrarCFDIV2
             Return MyBase.Channel.TimbrarCFDIV2(request)
         End Function
         
@@ -293,24 +293,24 @@ Namespace TimbradorPruebas
         ''' Same arguments and result type as TimbrarCFDI, but sent to the separate TimbrarCFDIV2
         ''' operation.
         ''' </summary>
-        Public Function TimbrarCFDIV2(ByVal accesos As Arrendamiento.TimbradorPruebas.accesos, ByVal comprobante As String) As Arrendamiento.TimbradorPruebas.acuseCFDI
-            Dim inValue As Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Request = New Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Request()
+        Public Function TimbrarCFDIV2(ByVal accesos As Global.Arrendamiento.TimbradorPruebas.accesos, ByVal comprobante As String) As Global.Arrendamiento.TimbradorPruebas.acuseCFDI
+            Dim inValue As Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Request = New Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Request()
             inValue.accesos = accesos
             inValue.comprobante = comprobante
-            Dim retVal As Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Response = CType(Me, Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).TimbrarCFDIV2(inValue)
+            Dim retVal As Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Response = CType(Me, Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).TimbrarCFDIV2(inValue)
             Return retVal.acuseCFDI
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Function TimbrarCFDIV2Async(ByVal request As Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Request) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Response) Implements Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.TimbrarCFDIV2Async
+        Function TimbrarCFDIV2Async(ByVal request As Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Request) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Response) Implements Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI.TimbrarCFDIV2Async
             Return MyBase.Channel.TimbrarCFDIV2Async(request)
         End Function
         
-        Public Function TimbrarCFDIV2Async(ByVal accesos As Arrendamiento.TimbradorPruebas.accesos, ByVal comprobante As String) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Response)
-            Dim inValue As Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Request = New Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Request()
+        Public Function TimbrarCFDIV2Async(ByVal accesos As Global.Arrendamiento.TimbradorPruebas.accesos, ByVal comprobante As String) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Response)
+            Dim inValue As Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Request = New Global.Arrendamiento.TimbradorPruebas.TimbrarCFDIV2Request()
             inValue.accesos = accesos
             inValue.comprobante = comprobante
-            Return CType(Me, Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).TimbrarCFDIV2Async(inValue)
+            Return CType(Me, Global.Arrendamiento.TimbradorPruebas.WSTimbradoCFDI).TimbrarCFDIV2Async(inValue)
         End Function
     End Class
 End Namespace

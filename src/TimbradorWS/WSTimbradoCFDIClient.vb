@@ -9,8 +9,8 @@ Namespace TimbradorWS
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")>  _
     Public Class WSTimbradoCFDIClient
-        Inherits System.ServiceModel.ClientBase(Of Arrendamiento.TimbradorWS.WSTimbradoCFDI)
-        Implements Arrendamiento.TimbradorWS.WSTimbradoCFDI
+        Inherits System.ServiceModel.ClientBase(Of Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI)
+        Implements Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI
         
         ''' <summary>
         ''' Reads the only endpoint configured for this contract. This throws if the config has
@@ -47,15 +47,15 @@ Namespace TimbradorWS
         ''' Hidden from IntelliSense. Callers normally use the plain-argument overload below.
         ''' </summary>
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function Cancelacion_1(ByVal request As Arrendamiento.TimbradorWS.Cancelacion_1Request) As Arrendamiento.TimbradorWS.Cancelacion_1Response Implements Arrendamiento.TimbradorWS.WSTimbradoCFDI.Cancelacion_1
+        Public Function Cancelacion_1(ByVal request As Global.Arrendamiento.TimbradorWS.Cancelacion_1Request) As Global.Arrendamiento.TimbradorWS.Cancelacion_1Response Implements Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI.Cancelacion_1
             ' The first use of Channel opens the client. Set the endpoint, behaviours and
             ' credentials before the first call, because ClientBase rejects most of these changes
             ' once it is open.
             Return MyBase.Channel.Cancelacion_1(request)
         End Function
         
-        Public Function Cancelacion_1(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal publicKey() As Byte, ByVal privateKey() As Byte, ByVal password As String, ByVal accesos As Arrendamiento.TimbradorWS.accesos) As Arrendamiento.TimbradorWS.wsCancelacionResponse
-            Dim inValue As Arrendamiento.TimbradorWS.Cancelacion_1Request = New Arrendamiento.TimbradorWS.Cancelacion_1Request()
+        Public Function Cancelacion_1(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal publicKey() As Byte, ByVal privateKey() As Byte, ByVal password As String, ByVal accesos As Global.Arrendamiento.TimbradorWS.accesos) As Global.Arrendamiento.TimbradorWS.wsCancelacionResponse
+            Dim inValue As Global.Arrendamiento.TimbradorWS.Cancelacion_1Request = New Global.Arrendamiento.TimbradorWS.Cancelacion_1Request()
             inValue.rfcEmisor = rfcEmisor
             inValue.fecha = fecha
             inValue.folios = folios
@@ -66,13 +66,13 @@ Namespace TimbradorWS
             ' The cast to the service interface picks the overload marked Implements, not this one
             ' with the same name. Both forms therefore send the same message through the same
             ' channel.
-            Dim retVal As Arrendamiento.TimbradorWS.Cancelacion_1Response = CType(Me,Arrendamiento.TimbradorWS.WSTimbradoCFDI).Cancelacion_1(inValue)
+            Dim retVal As Global.Arrendamiento.TimbradorWS.Cancelacion_1Response = CType(Me,Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI).Cancelacion_1(inValue)
             ' Brackets are needed because the response member is named after the keyword Return.
             Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function Cancelacion_1Async(ByVal request As Arrendamiento.TimbradorWS.Cancelacion_1Request) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorWS.Cancelacion_1Response) Implements Arrendamiento.TimbradorWS.WSTimbradoCFDI.Cancelacion_1Async
+        Public Function Cancelacion_1Async(ByVal request As Global.Arrendamiento.TimbradorWS.Cancelacion_1Request) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorWS.Cancelacion_1Response) Implements Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI.Cancelacion_1Async
             Return MyBase.Channel.Cancelacion_1Async(request)
         End Function
         
@@ -80,8 +80,8 @@ Namespace TimbradorWS
         ''' Unlike the synchronous form, this returns the whole response wrapper, so the caller must
         ''' read its return member.
         ''' </summary>
-        Public Function Cancelacion_1Async(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal publicKey() As Byte, ByVal privateKey() As Byte, ByVal password As String, ByVal accesos As Arrendamiento.TimbradorWS.accesos) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorWS.Cancelacion_1Response)
-            Dim inValue As Arrendamiento.TimbradorWS.Cancelacion_1Request = New Arrendamiento.TimbradorWS.Cancelacion_1Request()
+        Public Function Cancelacion_1Async(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal publicKey() As Byte, ByVal privateKey() As Byte, ByVal password As String, ByVal accesos As Global.Arrendamiento.TimbradorWS.accesos) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorWS.Cancelacion_1Response)
+            Dim inValue As Global.Arrendamiento.TimbradorWS.Cancelacion_1Request = New Global.Arrendamiento.TimbradorWS.Cancelacion_1Request()
             inValue.rfcEmisor = rfcEmisor
             inValue.fecha = fecha
             inValue.folios = folios
@@ -89,45 +89,45 @@ Namespace TimbradorWS
             inValue.privateKey = privateKey
             inValue.password = password
             inValue.accesos = accesos
-            Return CType(Me,Arrendamiento.TimbradorWS.WSTimbradoCFDI).Cancelacion_1Async(inValue)
+            Return CType(Me,Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI).Cancelacion_1Async(inValue)
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function Cancelacion_2(ByVal request As Arrendamiento.TimbradorWS.Cancelacion_2Request) As Arrendamiento.TimbradorWS.Cancelacion_2Response Implements Arrendamiento.TimbradorWS.WSTimbradoCFDI.Cancelacion_2
+        Public Function Cancelacion_2(ByVal request As Global.Arrendamiento.TimbradorWS.Cancelacion_2Request) As Global.Arrendamiento.TimbradorWS.Cancelacion_2Response Implements Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI.Cancelacion_2
             Return MyBase.Channel.Cancelacion_2(request)
         End Function
         
         ''' <summary>
         ''' Same request as Cancelacion_1, but a signatureType replaces the key bytes and password.
         ''' </summary>
-        Public Function Cancelacion_2(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal signatureType As Arrendamiento.TimbradorWS.SignatureType, ByVal accesos As Arrendamiento.TimbradorWS.accesos) As Arrendamiento.TimbradorWS.wsCancelacionResponse
-            Dim inValue As Arrendamiento.TimbradorWS.Cancelacion_2Request = New Arrendamiento.TimbradorWS.Cancelacion_2Request()
+        Public Function Cancelacion_2(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal signatureType As Global.Arrendamiento.TimbradorWS.SignatureType, ByVal accesos As Global.Arrendamiento.TimbradorWS.accesos) As Global.Arrendamiento.TimbradorWS.wsCancelacionResponse
+            Dim inValue As Global.Arrendamiento.TimbradorWS.Cancelacion_2Request = New Global.Arrendamiento.TimbradorWS.Cancelacion_2Request()
             inValue.rfcEmisor = rfcEmisor
             inValue.fecha = fecha
             inValue.folios = folios
             inValue.signatureType = signatureType
             inValue.accesos = accesos
-            Dim retVal As Arrendamiento.TimbradorWS.Cancelacion_2Response = CType(Me,Arrendamiento.TimbradorWS.WSTimbradoCFDI).Cancelacion_2(inValue)
+            Dim retVal As Global.Arrendamiento.TimbradorWS.Cancelacion_2Response = CType(Me,Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI).Cancelacion_2(inValue)
             Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function Cancelacion_2Async(ByVal request As Arrendamiento.TimbradorWS.Cancelacion_2Request) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorWS.Cancelacion_2Response) Implements Arrendamiento.TimbradorWS.WSTimbradoCFDI.Cancelacion_2Async
+        Public Function Cancelacion_2Async(ByVal request As Global.Arrendamiento.TimbradorWS.Cancelacion_2Request) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorWS.Cancelacion_2Response) Implements Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI.Cancelacion_2Async
             Return MyBase.Channel.Cancelacion_2Async(request)
         End Function
         
-        Public Function Cancelacion_2Async(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal signatureType As Arrendamiento.TimbradorWS.SignatureType, ByVal accesos As Arrendamiento.TimbradorWS.accesos) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorWS.Cancelacion_2Response)
-            Dim inValue As Arrendamiento.TimbradorWS.Cancelacion_2Request = New Arrendamiento.TimbradorWS.Cancelacion_2Request()
+        Public Function Cancelacion_2Async(ByVal rfcEmisor As String, ByVal fecha As String, ByVal folios() As String, ByVal signatureType As Global.Arrendamiento.TimbradorWS.SignatureType, ByVal accesos As Global.Arrendamiento.TimbradorWS.accesos) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorWS.Cancelacion_2Response)
+            Dim inValue As Global.Arrendamiento.TimbradorWS.Cancelacion_2Request = New Global.Arrendamiento.TimbradorWS.Cancelacion_2Request()
             inValue.rfcEmisor = rfcEmisor
             inValue.fecha = fecha
             inValue.folios = folios
             inValue.signatureType = signatureType
             inValue.accesos = accesos
-            Return CType(Me,Arrendamiento.TimbradorWS.WSTimbradoCFDI).Cancelacion_2Async(inValue)
+            Return CType(Me,Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI).Cancelacion_2Async(inValue)
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function TimbrarZip(ByVal request As Arrendamiento.TimbradorWS.TimbrarZipRequest) As Arrendamiento.TimbradorWS.TimbrarZipResponse Implements Arrendamiento.TimbradorWS.WSTimbradoCFDI.TimbrarZip
+        Public Function TimbrarZip(ByVal request As Global.Arrendamiento.TimbradorWS.TimbrarZipRequest) As Global.Arrendamiento.TimbradorWS.TimbrarZipResponse Implements Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI.TimbrarZip
             Return MyBase.Channel.TimbrarZip(request)
         End Function
         
@@ -135,11 +135,11 @@ Namespace TimbradorWS
         ''' acuse is assigned only after the call returns. If the call throws, the caller's variable
         ''' keeps its previous value.
         ''' </summary>
-        Public Function TimbrarZip(ByVal accesos As Arrendamiento.TimbradorWS.accesos, ByVal zip() As Byte, <System.Runtime.InteropServices.OutAttribute()> ByRef acuse As Arrendamiento.TimbradorWS.acuseRecepcionZip) As Byte()
-            Dim inValue As Arrendamiento.TimbradorWS.TimbrarZipRequest = New Arrendamiento.TimbradorWS.TimbrarZipRequest()
+        Public Function TimbrarZip(ByVal accesos As Global.Arrendamiento.TimbradorWS.accesos, ByVal zip() As Byte, <System.Runtime.InteropServices.OutAttribute()> ByRef acuse As Global.Arrendamiento.TimbradorWS.acuseRecepcionZip) As Byte()
+            Dim inValue As Global.Arrendamiento.TimbradorWS.TimbrarZipRequest = New Global.Arrendamiento.TimbradorWS.TimbrarZipRequest()
             inValue.accesos = accesos
             inValue.zip = zip
-            Dim retVal As Arrendamiento.TimbradorWS.TimbrarZipResponse = CType(Me,Arrendamiento.TimbradorWS.WSTimbradoCFDI).TimbrarZip(inValue)
+            Dim retVal As Global.Arrendamiento.TimbradorWS.TimbrarZipResponse = CType(Me,Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI).TimbrarZip(inValue)
             acuse = retVal.acuse
             Return retVal.[return]
         End Function
@@ -148,12 +148,12 @@ Namespace TimbradorWS
         ''' Only the wrapper form exists here. Callers set accesos and zip on a TimbrarZipRequest
         ''' and read both acuse and return from the response.
         ''' </summary>
-        Public Function TimbrarZipAsync(ByVal request As Arrendamiento.TimbradorWS.TimbrarZipRequest) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorWS.TimbrarZipResponse) Implements Arrendamiento.TimbradorWS.WSTimbradoCFDI.TimbrarZipAsync
+        Public Function TimbrarZipAsync(ByVal request As Global.Arrendamiento.TimbradorWS.TimbrarZipRequest) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorWS.TimbrarZipResponse) Implements Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI.TimbrarZipAsync
             Return MyBase.Channel.TimbrarZipAsync(request)
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function TimbrarCFDI(ByVal request As Arrendamiento.TimbradorWS.TimbrarCFDIRequest) As Arrendamiento.TimbradorWS.TimbrarCFDIResponse Implements Arrendamiento.TimbradorWS.WSTimbradoCFDI.TimbrarCFDI
+        Public Function TimbrarCFDI(ByVal request As Global.Arrendamiento.TimbradorWS.TimbrarCFDIRequest) As Global.Arrendamiento.TimbradorWS.TimbrarCFDIResponse Implements Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI.TimbrarCFDI
             Return MyBase.Channel.TimbrarCFDI(request)
         End Function
         
@@ -161,28 +161,28 @@ Namespace TimbradorWS
         ''' The result comes from the response's acuseCFDI member, not a return member as in the
         ''' cancel and zip calls.
         ''' </summary>
-        Public Function TimbrarCFDI(ByVal accesos As Arrendamiento.TimbradorWS.accesos, ByVal comprobante As String) As Arrendamiento.TimbradorWS.acuseCFDI
-            Dim inValue As Arrendamiento.TimbradorWS.TimbrarCFDIRequest = New Arrendamiento.TimbradorWS.TimbrarCFDIRequest()
+        Public Function TimbrarCFDI(ByVal accesos As Global.Arrendamiento.TimbradorWS.accesos, ByVal comprobante As String) As Global.Arrendamiento.TimbradorWS.acuseCFDI
+            Dim inValue As Global.Arrendamiento.TimbradorWS.TimbrarCFDIRequest = New Global.Arrendamiento.TimbradorWS.TimbrarCFDIRequest()
             inValue.accesos = accesos
             inValue.comprobante = comprobante
-            Dim retVal As Arrendamiento.TimbradorWS.TimbrarCFDIResponse = CType(Me,Arrendamiento.TimbradorWS.WSTimbradoCFDI).TimbrarCFDI(inValue)
+            Dim retVal As Global.Arrendamiento.TimbradorWS.TimbrarCFDIResponse = CType(Me,Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI).TimbrarCFDI(inValue)
             Return retVal.acuseCFDI
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function TimbrarCFDIAsync(ByVal request As Arrendamiento.TimbradorWS.TimbrarCFDIRequest) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorWS.TimbrarCFDIResponse) Implements Arrendamiento.TimbradorWS.WSTimbradoCFDI.TimbrarCFDIAsync
+        Public Function TimbrarCFDIAsync(ByVal request As Global.Arrendamiento.TimbradorWS.TimbrarCFDIRequest) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorWS.TimbrarCFDIResponse) Implements Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI.TimbrarCFDIAsync
             Return MyBase.Channel.TimbrarCFDIAsync(request)
         End Function
         
-        Public Function TimbrarCFDIAsync(ByVal accesos As Arrendamiento.TimbradorWS.accesos, ByVal comprobante As String) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorWS.TimbrarCFDIResponse)
-            Dim inValue As Arrendamiento.TimbradorWS.TimbrarCFDIRequest = New Arrendamiento.TimbradorWS.TimbrarCFDIRequest()
+        Public Function TimbrarCFDIAsync(ByVal accesos As Global.Arrendamiento.TimbradorWS.accesos, ByVal comprobante As String) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorWS.TimbrarCFDIResponse)
+            Dim inValue As Global.Arrendamiento.TimbradorWS.TimbrarCFDIRequest = New Global.Arrendamiento.TimbradorWS.TimbrarCFDIRequest()
             inValue.accesos = accesos
             inValue.comprobante = comprobante
-            Return CType(Me,Arrendamiento.TimbradorWS.WSTimbradoCFDI).TimbrarCFDIAsync(inValue)
+            Return CType(Me,Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI).TimbrarCFDIAsync(inValue)
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function TimbrarCFDIV2(ByVal request As Arrendamiento.TimbradorWS.TimbrarCFDIV2Request) As Arrendamiento.TimbradorWS.TimbrarCFDIV2Response Implements Arrendamiento.TimbradorWS.WSTimbradoCFDI.TimbrarCFDIV2
+        Public Function TimbrarCFDIV2(ByVal request As Global.Arrendamiento.TimbradorWS.TimbrarCFDIV2Request) As Global.Arrendamiento.TimbradorWS.TimbrarCFDIV2Response Implements Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI.TimbrarCFDIV2
             Return MyBase.Channel.TimbrarCFDIV2(request)
         End Function
         
@@ -190,24 +190,24 @@ Namespace TimbradorWS
         ''' Takes the same arguments and returns the same type as TimbrarCFDI, but goes to a
         ''' separate service operation.
         ''' </summary>
-        Public Function TimbrarCFDIV2(ByVal accesos As Arrendamiento.TimbradorWS.accesos, ByVal comprobante As String) As Arrendamiento.TimbradorWS.acuseCFDI
-            Dim inValue As Arrendamiento.TimbradorWS.TimbrarCFDIV2Request = New Arrendamiento.TimbradorWS.TimbrarCFDIV2Request()
+        Public Function TimbrarCFDIV2(ByVal accesos As Global.Arrendamiento.TimbradorWS.accesos, ByVal comprobante As String) As Global.Arrendamiento.TimbradorWS.acuseCFDI
+            Dim inValue As Global.Arrendamiento.TimbradorWS.TimbrarCFDIV2Request = New Global.Arrendamiento.TimbradorWS.TimbrarCFDIV2Request()
             inValue.accesos = accesos
             inValue.comprobante = comprobante
-            Dim retVal As Arrendamiento.TimbradorWS.TimbrarCFDIV2Response = CType(Me,Arrendamiento.TimbradorWS.WSTimbradoCFDI).TimbrarCFDIV2(inValue)
+            Dim retVal As Global.Arrendamiento.TimbradorWS.TimbrarCFDIV2Response = CType(Me,Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI).TimbrarCFDIV2(inValue)
             Return retVal.acuseCFDI
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Public Function TimbrarCFDIV2Async(ByVal request As Arrendamiento.TimbradorWS.TimbrarCFDIV2Request) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorWS.TimbrarCFDIV2Response) Implements Arrendamiento.TimbradorWS.WSTimbradoCFDI.TimbrarCFDIV2Async
+        Public Function TimbrarCFDIV2Async(ByVal request As Global.Arrendamiento.TimbradorWS.TimbrarCFDIV2Request) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorWS.TimbrarCFDIV2Response) Implements Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI.TimbrarCFDIV2Async
             Return MyBase.Channel.TimbrarCFDIV2Async(request)
         End Function
         
-        Public Function TimbrarCFDIV2Async(ByVal accesos As Arrendamiento.TimbradorWS.accesos, ByVal comprobante As String) As System.Threading.Tasks.Task(Of Arrendamiento.TimbradorWS.TimbrarCFDIV2Response)
-            Dim inValue As Arrendamiento.TimbradorWS.TimbrarCFDIV2Request = New Arrendamiento.TimbradorWS.TimbrarCFDIV2Request()
+        Public Function TimbrarCFDIV2Async(ByVal accesos As Global.Arrendamiento.TimbradorWS.accesos, ByVal comprobante As String) As System.Threading.Tasks.Task(Of Global.Arrendamiento.TimbradorWS.TimbrarCFDIV2Response)
+            Dim inValue As Global.Arrendamiento.TimbradorWS.TimbrarCFDIV2Request = New Global.Arrendamiento.TimbradorWS.TimbrarCFDIV2Request()
             inValue.accesos = accesos
             inValue.comprobante = comprobante
-            Return CType(Me,Arrendamiento.TimbradorWS.WSTimbradoCFDI).TimbrarCFDIV2Async(inValue)
+            Return CType(Me,Global.Arrendamiento.TimbradorWS.WSTimbradoCFDI).TimbrarCFDIV2Async(inValue)
         End Function
     End Class
 End Namespace
