@@ -168,8 +168,11 @@ Public Class FormPrincipal
         ' the move loop to the system.
         Me.Size = New Size(882, 549)
         btnRestaurar.SendToBack()
-        ReleaseCapture()
-        SendMessage(Me.Handle, &H112, &HF012, 0)
+        Try
+            ReleaseCapture()
+            SendMessage(Me.Handle, &H112, &HF012, 0)
+        Catch ex As TypeLoadException ' user32 is not there under Mono on Linux: no drag
+        End Try
     End Sub
     Private Sub BtnCerrarSesion_Click(sender As Object, e As EventArgs) Handles BtnCerrarSesion.Click
         If arrendamientoActual.isLogin Then
