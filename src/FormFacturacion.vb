@@ -700,7 +700,7 @@ Public Class FormFacturacion
     ''' </summary>
     Sub NuevoDocumento()
         gridFacturas.Rows.Clear()
-        dateFecha.Text = DateTime.Now.ToString("dd-MM-yyyy")
+        dateFecha.Value = DateTime.Now.Date
         dropClientes.SelectedIndex = -1
         dropCondicion.SelectedIndex = -1
         dropUSOCFDI.SelectedIndex = -1

@@ -19,7 +19,8 @@ Public Class FormInmueble
     ''' again.
     ''' </summary>
     Private Sub gridInmuebles_SelectionChanged(sender As Object, e As EventArgs) Handles gridInmuebles.SelectionChanged
-        If gridInmuebles.SelectedRows.Count > 0 Then
+        ' Mono's Rows.Add selects the first row before it holds its values: such a row is skipped.
+        If gridInmuebles.SelectedRows.Count > 0 AndAlso gridInmuebles.CurrentRow.Cells("clId").Value IsNot Nothing Then
             Dim renglon As DataGridViewRow = gridInmuebles.CurrentRow
             ' The hidden clId column carries the key used by editarInmueble; CInt turns an empty
             ' cell into 0.

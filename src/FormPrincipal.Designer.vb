@@ -372,6 +372,7 @@ Partial Class FormPrincipal
         Me.Controls.Add(Me.pMenu)
         Me.Controls.Add(Me.pnlTitulo)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.KeyPreview = True
         Me.Name = "FormPrincipal"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "FormPrincipal"

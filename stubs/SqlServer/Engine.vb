@@ -105,6 +105,7 @@ Class Engine
 			Dim sc As New Scope, names = Text.RegularExpressions.Regex.Matches(decl, "@[^\s,]+")
 			For i = 0 To ps.Count - 1
 				If ps(i).Name = "" AndAlso i < names.Count Then ps(i).Name = names(i).Value
+				If ps(i).NoValue AndAlso Not ps(i).Output Then Throw New TsqlError(8178, $"The parameterized query '({decl}){sql}' expects the parameter '{ps(i).Name}', which was not supplied.")
 				sc.Put(ps(i).Name, ps(i).Value, ps(i).Type)
 			Next
 			For Each b In Parse(sql).Batches : ExecList(b.Statements, sc) : Next

@@ -169,7 +169,8 @@ Class TdsConnection
 			Dim ps As New List(Of Param)
 			While r.BaseStream.Position < m.Length AndAlso m(CInt(r.BaseStream.Position)) < &HFE
 				Dim p As New Param With {.Name = Encoding.Unicode.GetString(r.ReadBytes(r.ReadByte() * 2))}
-				p.Output = (r.ReadByte() And 1) <> 0
+				Dim st = r.ReadByte() ' status: 1 output, 2 default value (SqlClient sends a Nothing value so)
+				p.Output = (st And 1) <> 0 : p.NoValue = (st And 2) <> 0
 				ReadValue(r, p)
 				ps.Add(p)
 			End While
@@ -289,7 +290,7 @@ Class TdsConnection
 End Class
 
 Class Param
-	Public Name As String, Value As Object, Type As String, Output As Boolean
+	Public Name As String, Value As Object, Type As String, Output As Boolean, NoValue As Boolean
 End Class
 
 ' A result column as sent in COLMETADATA: Kind is int, bigint, smallint, tinyint, bit, float, decimal,

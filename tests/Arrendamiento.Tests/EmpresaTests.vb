@@ -4,7 +4,7 @@ Public Class EmpresaTests
 
     <Fact>
     Public Sub LaEmpresaElegidaFijaServidorBaseYUsuarios()
-        Dim login = Pantalla(Of FormLogin)()
+        Dim login = PantallaLogin()
         login.dropEmpresa.SelectedIndex = login.dropEmpresa.FindStringExact("Juan Lopez")
         Assert.Equal("servidor-lm.example", Globales.SERVER)
         Assert.Equal("ArrendamientoLM", Globales.BASE_DATOS)
