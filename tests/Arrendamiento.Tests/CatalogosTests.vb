@@ -5,11 +5,6 @@ Imports Arrendamiento
 
 Public Class CatalogosTests
 
-    ''' <summary>xunit moves the current folder to the test assembly's; the program's paths are in run/.</summary>
-    Public Sub New()
-        Directory.SetCurrentDirectory(Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../run")))
-    End Sub
-
     <Fact>
     Public Sub ClienteSeAgregaSeBuscaYSeEdita()
         Entrar("Juan Lopez")
