@@ -411,7 +411,8 @@ GO
 INSERT INTO TbaUsuarios (Usuario, Password) VALUES (N'ADMIN', N'1234')
 INSERT INTO TbaSucursales (Descripcion) VALUES (N'MATRIZ')
 INSERT INTO TbaParametros (RFC, Empresa, CP, c_RegimenFiscal, IvaManejar, RutaCFD, RutaPDF, RutaCFDI, RutaErrores, LeyendaDocumento, IdSucursal)
-    VALUES (N'EKU9003173C9', N'EMPRESA DE PRUEBA', N'06000', N'601', 16, N'C:\XML\CFD\', N'C:\XML\PDF\', N'C:\XML\CFDI\', N'C:\XML\Errores\',
+    VALUES (N'EKU9003173C9', N'EMPRESA DE PRUEBA', N'06000', N'601', 16, N'C:\XML\' + DB_NAME() + N'\CFD\', N'C:\XML\' + DB_NAME() + N'\PDF\',
+        N'C:\XML\' + DB_NAME() + N'\CFDI\', N'C:\XML\' + DB_NAME() + N'\Errores\',
         N'Este documento es una representación impresa de un CFDI', 1)
 INSERT INTO TbaParametrosSeries (Serie, TipoDoc, FolioInicial, FolioFinal, FolioActual, Bloqueado) VALUES (N'A', 1, 1, 1000, 1, 0)
 INSERT INTO TbaParametrosCer (RutaCertificado, Rutakey, RutaLlavePrivada)

@@ -313,7 +313,7 @@ Partial Public Class Arrendamiento
 							If DataReader("IvaImporte") > 0 Then
 								descripcionConcepto.TasaOCuota = Format(DataReader("Impuesto") / 100, "##0.000000")
 							Else
-								descripcionConcepto.TasaOCuota = Format(DataReader("Impuesto"), "##0.000000")
+								descripcionConcepto.TasaOCuota = Format(DataReader("Impuesto") / 100, "##0.000000")
 							End If
 							descripcionConcepto.ImpuestoImporte = Format(DataReader("IvaImporte"), "##0.00")
 							tablaComprobante.Add(descripcionConcepto)

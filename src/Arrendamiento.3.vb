@@ -127,7 +127,8 @@ Partial Public Class Arrendamiento
 
             Dim WS As TimbradorWS.WSTimbradoCFDIClient = New TimbradorWS.WSTimbradoCFDIClient
 
-            Dim timbrar = WS.TimbrarCFDI(CFDI_Timbrar)
+            ' Called off the UI thread's context: under Mono the reply could wait on the blocked UI thread.
+            Dim timbrar = Task.Run(Function() WS.TimbrarCFDI(CFDI_Timbrar)).GetAwaiter().GetResult()
 
             ' In Visual Basic, <> Nothing on a String treats Nothing and "" alike, so an empty
             ' error string counts as success.

@@ -60,6 +60,7 @@ Class Engine
 		Db.CreateFunction(Of Object, Object)("upper", Function(s) If(TypeOf s Is String, CObj(CStr(s).ToUpperInvariant()), s))
 		Db.CreateFunction(Of Object, Object)("lower", Function(s) If(TypeOf s Is String, CObj(CStr(s).ToLowerInvariant()), s))
 		Db.CreateFunction(Of Object)("newid", Function() Guid.NewGuid().ToString().ToUpperInvariant())
+		Db.CreateFunction(Of Object)("db_name", Function() IO.Path.GetFileNameWithoutExtension(file))
 		Db.CreateFunction(Of Object, Object)("object_id", AddressOf ObjectId)
 		Db.CreateFunction(Of Object, Object, Boolean)("like", AddressOf SqlLike)
 		Run("PRAGMA busy_timeout=10000")

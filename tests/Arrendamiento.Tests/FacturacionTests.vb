@@ -1,0 +1,185 @@
+Imports System.Security.Cryptography
+Imports System.Security.Cryptography.X509Certificates
+Imports System.Xml.Linq
+Imports Arrendamiento
+Imports <xmlns:cfdi="http://www.sat.gob.mx/cfd/4">
+Imports <xmlns:tfd="http://www.sat.gob.mx/TimbreFiscalDigital">
+
+Public Class FacturacionTests
+
+    ''' <summary>Another taxpayer's seal certificate (DER), whose key is not the company's.</summary>
+    Const CertificadoAjeno = "MIICcDCCAdmgAwIBAgIUMzAwMDEwMDAwMDA1MDAwMDAwMDEwDQYJKoZIhvcNAQELBQAwSjEkMCIGA1UEAwwbT1RSTyBDT05UUklCVVlFTlRFIFNBIERFIENWMRUwEwYDVQQtDAxPQ08wMTAxMDFBQjExCzAJBgNVBAYTAk1YMB4XDTI2MTIxNTA1MjAxNFoXDTM2MTIxMjA1MjAxNFowSjEkMCIGA1UEAwwbT1RSTyBDT05UUklCVVlFTlRFIFNBIERFIENWMRUwEwYDVQQtDAxPQ08wMTAxMDFBQjExCzAJBgNVBAYTAk1YMIGfMA0GCSqGSIb3DQEBAQUAA4GNADCBiQKBgQC4ny7JO2zpVW3ig0rhwFmVmeIyFllK4AvfoR2hckCkeORevL2M4nWY1bmi3JuG5z3O2JafQyow6MQJAqiWJ7z/js+9Ow/yxPubjeVibESVkPZ/HffnAYM+QY8T0T1ZYeezfhHX1wqpyqLIBcG3oC7aDKQ4EOw9VhwzhfeFvptGBwIDAQABo1MwUTAdBgNVHQ4EFgQU94AKJLvX9uUR/7w+lH3ZUrfWFbgwHwYDVR0jBBgwFoAU94AKJLvX9uUR/7w+lH3ZUrfWFbgwDwYDVR0TAQH/BAUwAwEB/zANBgkqhkiG9w0BAQsFAAOBgQB5KcMeE0Lc0rvwFZaBJsVB3YWVglBt1+4XiBFBYxnZLOqEjhMCrEfSgUNpWwr9R7NWN6R8YN4L1Qz//X7Zc86rkw5sMrjfvhN2Kutwootim86wZmZhmvEThzQg/2P2yRlijMS4dgEz8Q2DFg/bKMp3KMkZ4BPDfRjwSzXkZySEYw=="
+
+    ''' <summary>
+    ''' Logs in to the company and opens Facturación from the menu.
+    ''' </summary>
+    Private Function Abrir(empresa As String) As FormFacturacion
+        Entrar(empresa)
+        Principal().FacturacionDetalladaToolStripMenuItem.PerformClick()
+        Return Pantalla(Of FormFacturacion)()
+    End Function
+
+    ''' <summary>Types a grid line cell by cell (Codigo Fiscal, Unidad, Cantidad, Descripcion, Precio), ending each edit.</summary>
+    Private Sub Renglon(f As FormFacturacion, ParamArray valores As String())
+        Dim g = f.gridFacturas
+        Dim fila = g.NewRowIndex
+        For c = 1 To valores.Length
+            g.CurrentCell = g(c, fila)
+            g.BeginEdit(True)
+            g.EditingControl.Text = valores(c - 1)
+            g.EndEdit()
+        Next
+    End Sub
+
+    ''' <summary>Fills the header for the client and enters a rent, a service and a line without price.</summary>
+    Private Sub Llenar(f As FormFacturacion, cliente As Integer)
+        f.dropClientes.SelectedValue = cliente
+        f.dropCondicion.SelectedIndex = 0
+        f.dropUSOCFDI.SelectedValue = "G03"
+        f.dropFormapago.SelectedValue = "03"
+        f.dropMetodoPago.SelectedValue = "PUE"
+        If f.dropInmueble.Enabled Then f.dropInmueble.SelectedIndex = 0
+        f.dropMoneda.SelectedValue = "MXN"
+        f.txtTC.Text = "1"
+        Renglon(f, "80131500", "MES", "1", "Renta de enero", "10000")
+        Renglon(f, "80131502", "ACTIVIDAD", "2", "Mantenimiento", "500")
+        Renglon(f, "80131502", "PIEZA", "1", "Llave de acceso", "0")
+    End Sub
+
+    Private Function Folio() As Integer
+        Return Modales.Valor("select FolioActual from TbaParametrosSeries where Serie = 'A'")
+    End Function
+
+    ''' <summary>How many messages smtp4dev holds with this subject and two attachments.</summary>
+    Private Function Correos(asunto As String) As Integer
+        Using w As New Net.WebClient
+            Dim lista = w.DownloadString("http://127.0.0.1:5080/api/messages?pageSize=1000")
+            Return Text.RegularExpressions.Regex.Matches(lista, """subject"":""" & asunto & """,""attachmentCount"":2").Count
+        End Using
+    End Function
+
+    <Theory>
+    <InlineData("Luis Lopez", "10486.66", "2273.34", "001002003")>
+    <InlineData("Obras del Valle", "12760.00", Nothing, Nothing)>
+    Public Sub LaFacturaSeGuardaTimbraImprimeYEnvia(empresa As String, total As String, retenidos As String, predial As String)
+        Dim f = Abrir(empresa)
+        ' An earlier invoice, cancelled at the tax authority, to link by serie and folio.
+        Dim uuidCancelado = Guid.NewGuid().ToString().ToUpper()
+        Modales.Valor("insert into TbaFacturasSAT (Serie, Folio, Estado) values ('A', 0, 0) insert into TbaFacturasSATCFDI (Serie, Folio, UUID) values ('A', 0, @p)", uuidCancelado)
+        Dim n = Folio(), enviados = Correos("Folio factura: " & n), inicio = Now.AddSeconds(-1)
+        Using d As New Dialogos With {.Respuesta = DialogResult.Cancel}
+            Llenar(f, 1)
+            f.dropSerie.SelectedIndex = 0
+            f.txtFolioCancelado.Text = "0"
+            Modales.Tecla(f.txtFolioCancelado, Keys.Enter)
+            Assert.Equal(uuidCancelado, f.gridUUID(1, 0).Value)
+            Assert.Equal("MON", f.gridFacturas("clClaveUnidad", 0).Value)
+            Assert.Equal(1000, CInt(f.gridFacturas("clImporte", 1).Value))
+            Assert.Equal("11,000.0000", f.Lbl_RENTA.Text)
+
+            f.BtnGuardar.PerformClick()
+            Assert.Equal({"Correo enviado correctamente"}, d.Mensajes)
+            Assert.Equal({"FormTimbra", "FormReportes", "FormMsgBox"}, d.Formas)
+        End Using
+
+        Assert.Equal(n + 1, Folio())
+        Assert.Equal(0, f.gridFacturas.RowCount - 1)
+        Dim xml = XDocument.Load(CStr(Modales.Valor("select ArchivoTimbrar from TbaFacturasSAT where Serie = 'A' and Folio = @p", n)))
+        Dim raiz = xml.<cfdi:Comprobante>.Single()
+        Assert.Equal({"1.000", "2.000", "1.000"}, raiz...<cfdi:Concepto>.Select(Function(c) c.@Cantidad))
+        Assert.Equal(total, raiz.@Total)
+        Assert.Equal("1760.00", raiz.<cfdi:Impuestos>.@TotalImpuestosTrasladados)
+        Assert.Equal(retenidos, raiz.<cfdi:Impuestos>.@TotalImpuestosRetenidos)
+        Assert.All(raiz...<cfdi:Traslado>, Sub(t) Assert.Equal("0.160000", t.@TasaOCuota))
+        Assert.Equal(predial, raiz...<cfdi:CuentaPredial>.@Numero)
+        Assert.Equal(uuidCancelado, raiz...<cfdi:CfdiRelacionado>.@UUID)
+
+        ' The seal verifies with the certificate over the chain the stylesheet gives.
+        Dim xslt As New System.Xml.Xsl.XslCompiledTransform()
+        xslt.Load("C:\XML\xslt40\cadenaoriginal_4_0.xslt")
+        Dim cadena As New StringWriter()
+        xslt.Transform(xml.CreateReader(), Nothing, cadena)
+        Dim cer As New X509Certificate2(Convert.FromBase64String(raiz.@Certificado))
+        Assert.True(cer.GetRSAPublicKey().VerifyData(Text.Encoding.UTF8.GetBytes(cadena.ToString()), Convert.FromBase64String(raiz.@Sello), HashAlgorithmName.SHA256, RSASignaturePadding.Pkcs1))
+
+        Assert.Equal(raiz...<tfd:TimbreFiscalDigital>.@UUID, Modales.Valor("select UUID from TbaFacturasSATCFDI where Serie = 'A' and Folio = @p", n))
+        Assert.Equal(3, CInt(Modales.Valor("select count(*) from TbaFacturacionServiciosDetalladaDetalle d inner join TbaFacturacionServiciosDetallada f on f.IdFacturacionServicioDetallada = d.IdFacturacionServicioDetallada where f.Folio = @p", "A " & n)))
+        Assert.Equal(3, CInt(Modales.Valor("select count(*) from cfdiConceptos where Serie = 'A' and Folio = @p", n)))
+        Assert.Equal(1, CInt(Modales.Valor("select count(*) from cfdiComprobante where Serie = 'A' and Folio = @p", n)))
+        Assert.True(File.Exists(Modales.Valor("select ArchivoPDF from TbaFacturasSAT where Serie = 'A' and Folio = @p", n)))
+        Assert.True(File.GetLastWriteTime("c:\Punto de Venta\SelloBD.jpg") >= inicio)
+        Assert.Equal(enviados + 1, Correos("Folio factura: " & n))
+    End Sub
+
+    <Fact>
+    Public Sub LaCapturaRechazaCodigoInvalidoCamposVaciosYFolioNoCancelado()
+        Dim f = Abrir("Juan Lopez")
+        Dim n = Folio()
+        Using d As New Dialogos With {.Respuesta = DialogResult.Cancel}
+            Renglon(f, "99999999")
+            Assert.Null(f.gridFacturas(1, 0).Value)
+            f.gridFacturas.CurrentCell = f.gridFacturas(2, 0)
+            f.gridFacturas.BeginEdit(True)
+            Assert.Contains("MES", CType(f.gridFacturas.EditingControl, TextBox).AutoCompleteCustomSource.Cast(Of String)())
+            f.gridFacturas.EndEdit()
+
+            f.BtnGuardar.PerformClick()
+            Assert.True(f.gridFacturas.AllowUserToAddRows)
+
+            f.dropSerie.SelectedIndex = 0
+            f.txtFolioCancelado.Text = "999"
+            Modales.Tecla(f.txtFolioCancelado, Keys.Enter)
+            Assert.Equal(0, f.gridUUID.RowCount)
+            Assert.Equal({"Codigo fiscal no valido", "Los campos marcado en rojo son obligatorios", "Factura no existe o no esta cancelada"}, d.Mensajes)
+        End Using
+        Assert.Equal(n, Folio())
+    End Sub
+
+    <Fact>
+    Public Sub SinCertificadoNadaSeGuardaYConUnoAjenoElPacRechazaYOfreceReintentar()
+        Dim f = Abrir("Bienes Raices Mirador")
+        Const filas = "select (select count(*) from TbaFacturacionServiciosDetallada) + (select count(*) from TbaFacturacionServiciosDetalladaDetalle) + (select count(*) from TbaFacturasSAT) + (select count(*) from cfdiConceptos)"
+        Dim n = Folio(), antes = Modales.Valor(filas)
+        File.WriteAllBytes("C:\XML\CSD\Ajeno.cer", Convert.FromBase64String(CertificadoAjeno))
+        Try
+            Using d As New Dialogos With {.Respuesta = DialogResult.Cancel}
+                Modales.Valor("update TbaParametrosCer set RutaCertificado = 'C:\XML\CSD\NoEsta.cer'")
+                Llenar(f, 1)
+                f.BtnGuardar.PerformClick()
+                Assert.Equal(n, Folio())
+                Assert.Equal(antes, Modales.Valor(filas))
+
+                Modales.Valor("update TbaParametrosCer set RutaCertificado = 'C:\XML\CSD\Ajeno.cer'")
+                Llenar(f, 1)
+                f.BtnGuardar.PerformClick()
+                Assert.StartsWith("Error:  302 Sello", d.Mensajes.Last())
+                Assert.Equal({"FormTimbra", "FormMsgBox", "FormTimbra", "FormMsgBox"}, d.Formas)
+            End Using
+            Assert.Equal(n + 1, Folio())
+            Assert.True(File.Exists(Modales.Valor("select ArchivoErrores from TbaFacturasSAT where Serie = 'A' and Folio = @p", n)))
+            Assert.Equal(0, CInt(Modales.Valor("select count(*) from TbaFacturasSATCFDI where Serie = 'A' and Folio = @p", n)))
+        Finally
+            Modales.Valor("update TbaParametrosCer set RutaCertificado = 'C:\XML\CSD\CSD_Prueba.cer'")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SinDireccionNoHayCorreoNiAvisoYSinServidorSeAvisa()
+        Dim f = Abrir("Maria Lopez")
+        Dim n = Folio(), enviados = Correos("Folio factura: " & n)
+        Using d As New Dialogos With {.Respuesta = DialogResult.Cancel}
+            Llenar(f, 2)
+            f.BtnGuardar.PerformClick()
+            Assert.Empty(d.Mensajes)
+            Assert.Equal(enviados, Correos("Folio factura: " & n))
+
+            Modales.Valor("delete from TbaServidorEmail")
+            Try
+                Call New Global.Arrendamiento.Arrendamiento().EnvioCorreoDeFacturas(Modales.Valor("select IdFacturaSAT from TbaFacturasSAT where Serie = 'A' and Folio = @p", n))
+                Assert.Equal({"El servidor de correo no esta configurado"}, d.Mensajes)
+            Finally
+                Modales.Valor("insert into TbaServidorEmail (Host, UserName, Password, Puerto) values ('127.0.0.1', 'facturacion@arrendamiento.example', 'smtp4dev', '2525')")
+            End Try
+        End Using
+    End Sub
+End Class
