@@ -1,5 +1,3 @@
-Imports Arrendamiento
-
 Public Class EmpresaTests
 
     <Fact>

@@ -1,7 +1,6 @@
 Imports System.Security.Cryptography
 Imports System.Security.Cryptography.X509Certificates
 Imports System.Xml.Linq
-Imports Arrendamiento
 Imports <xmlns:cfdi="http://www.sat.gob.mx/cfd/4">
 Imports <xmlns:tfd="http://www.sat.gob.mx/TimbreFiscalDigital">
 

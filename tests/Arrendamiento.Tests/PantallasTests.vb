@@ -1,32 +1,4 @@
-Imports System.Data.SqlClient
-Imports Arrendamiento
-
 Public Class PantallasTests
-
-    ''' <summary>Runs abrir; once a form of type T is up (a modal one), hands it to responder, which
-    ''' must close it.</summary>
-    Private Sub AlMostrarse(Of T As Form)(abrir As Action, responder As Action(Of T))
-        Using reloj As New Timer With {.Interval = 50}
-            AddHandler reloj.Tick, Sub()
-                                       Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                       If f Is Nothing Then Return
-                                       reloj.Stop()
-                                       responder(f)
-                                   End Sub
-            reloj.Start()
-            abrir()
-        End Using
-    End Sub
-
-    ''' <summary>One value from the chosen company's database; values go in as @p0, @p1...</summary>
-    Private Function Consulta(sql As String, ParamArray valores As Object()) As Object
-        Using cn As SqlConnection = New ConexionSQL().AbrirConexion(), cmd As New SqlCommand(sql, cn)
-            For i = 0 To valores.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, valores(i))
-            Next
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
 
     <Fact>
     Public Sub CadaPantallaAbreDesdeSuMenuConSusDatos()
@@ -34,7 +6,7 @@ Public Class PantallasTests
         ' The second login goes through Cerrar sesión, which closes screens earlier tests left open.
         Entrar("Maria Lopez")
         Entrar("Maria Lopez")
-        Consulta("INSERT INTO TbaFacturasSAT (Serie, Folio, Estado, IdCliente) VALUES (@p0, 1, 1, 1)", "PANTALLAS")
+        Modales.Valor("INSERT INTO TbaFacturasSAT (Serie, Folio, Estado, IdCliente) VALUES (@p, 1, 1, 1)", "PANTALLAS")
 
         p.FacturacionDetalladaToolStripMenuItem.PerformClick()
         Dim fac = Pantalla(Of FormFacturacion)()
@@ -60,11 +32,10 @@ Public Class PantallasTests
         Assert.NotEqual(0, inmuebles.gridInmuebles.Rows.Count)
 
         Dim clientesReporte = 0
-        AlMostrarse(Of FormReporteFacturas)(Sub() p.ReporteDeFacturasToolStripMenuItem.PerformClick(),
-                                            Sub(f)
-                                                clientesReporte = f.dropCliente.Items.Count
-                                                f.Close()
-                                            End Sub)
+        Modales.Atender(Sub(f As Form)
+                            clientesReporte = CType(f, FormReporteFacturas).dropCliente.Items.Count
+                            f.Close()
+                        End Sub, Sub() p.ReporteDeFacturasToolStripMenuItem.PerformClick())
         Assert.True(clientesReporte >= 2)
     End Sub
 
@@ -73,11 +44,10 @@ Public Class PantallasTests
         For Each caso In {(True, "BtnCancelar", DialogResult.Cancel), (True, "BtnAceptar", DialogResult.OK), (False, "BtnAceptar", DialogResult.OK)}
             Dim respuesta As DialogResult, visto = ""
             Using msg As New FormMsgBox With {.mensaje = "Factura sin timbrar", .titulo = "¿Desea reintentar?", .solicitud = caso.Item1}
-                AlMostrarse(Of FormMsgBox)(Sub() respuesta = msg.ShowDialog(),
-                                           Sub(f)
-                                               visto = f.lblTitulo.Text & "|" & f.lblMensaje.Text & "|" & f.BtnCancelar.Visible
-                                               CType(f.Controls.Find(caso.Item2, True)(0), Button).PerformClick()
-                                           End Sub)
+                Modales.Atender(Sub(f As Form)
+                                    visto = msg.lblTitulo.Text & "|" & msg.lblMensaje.Text & "|" & msg.BtnCancelar.Visible
+                                    CType(f.Controls.Find(caso.Item2, True)(0), Button).PerformClick()
+                                End Sub, Sub() respuesta = msg.ShowDialog())
             End Using
             Assert.Equal("¿Desea reintentar?|Factura sin timbrar|" & caso.Item1, visto)
             Assert.Equal(caso.Item3, respuesta)
@@ -88,7 +58,7 @@ Public Class PantallasTests
     Public Sub UnaOrdenQueFallaDentroDeLaFacturaNoDejaNada()
         Entrar("Luis Lopez")
         Const cuenta = "SELECT (SELECT COUNT(*) FROM TbaFacturacionServiciosDetallada) + (SELECT COUNT(*) FROM TbaFacturacionServiciosDetalladaDetalle)"
-        Dim antes = Consulta(cuenta)
+        Dim antes = Modales.Valor(cuenta)
         Dim grid As New DataGridView With {.AllowUserToAddRows = False}
         For Each c In {"clCodigoFiscal", "clClaveUnidad", "clCantidad", "clDescripcion", "clPrecio", "clImporte"}
             grid.Columns.Add(c, c)
@@ -100,6 +70,6 @@ Public Class PantallasTests
 
         Call New Arrendamiento().GeneraFactura(New FacturaSAT With {.tipo_factura = 1, .tipo_documento = 1}, factura, grid)
         Assert.NotEqual(0, factura.IdFacturacionServicioDetallada)
-        Assert.Equal(antes, Consulta(cuenta))
+        Assert.Equal(antes, Modales.Valor(cuenta))
     End Sub
 End Class

@@ -37,3 +37,40 @@ Public Module Programa
         Return login
     End Function
 End Module
+
+''' <summary>
+''' Drives the program's own modal dialogs and key handlers from a test, as a user would.
+''' </summary>
+Public Module Modales
+
+    ''' <summary>Runs paso; each modal dialog that opens meanwhile is answered once by respuesta, on its own message loop.</summary>
+    Public Sub Atender(respuesta As Action(Of Form), paso As Action)
+        Dim vistos As New HashSet(Of Form)
+        Using reloj As New Timer With {.Interval = 100}
+            AddHandler reloj.Tick, Sub()
+                                       For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible AndAlso vistos.Add(x)).ToList()
+                                           f.BeginInvoke(Sub() respuesta(f))
+                                       Next
+                                   End Sub
+            reloj.Start()
+            paso()
+        End Using
+    End Sub
+
+    ''' <summary>The first column of the first row the query gives, on the company's database.</summary>
+    Public Function Valor(sql As String, Optional p As Object = Nothing) As Object
+        Using cn As SqlConnection = New ConexionSQL().AbrirConexion(), cmd As New SqlCommand(sql, cn)
+            cmd.Parameters.AddWithValue("@p", If(p, DBNull.Value))
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>What the user does to the control: raises its event nombre ("KeyDown", "CellDoubleClick") with e.</summary>
+    Public Sub Evento(c As Control, nombre As String, e As EventArgs)
+        c.GetType().GetMethod("On" & nombre, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
+    End Sub
+
+    Public Sub Tecla(c As Control, k As Keys)
+        Evento(c, "KeyDown", New KeyEventArgs(k))
+    End Sub
+End Module

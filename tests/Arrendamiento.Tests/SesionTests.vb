@@ -1,13 +1,4 @@
-Imports System.Reflection
-Imports Arrendamiento
-
 Public Class SesionTests
-
-    ''' <summary>Raises a control's event as its protected On* method does: a PictureBox has no
-    ''' PerformClick, and no window manager gives FormPrincipal the keyboard focus here.</summary>
-    Private Sub Lanza(c As Control, metodo As String, e As EventArgs)
-        GetType(Control).GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
-    End Sub
 
     <Fact>
     Public Sub EntrarMuestraUsuarioYEmpresaYF10OCerrarSesionVuelvenAlInicio()
@@ -18,7 +9,7 @@ Public Class SesionTests
         Assert.Equal("LUIS LOPEZ", p.lblTitulo.Text)
         Assert.Empty(p.pnlFormularios.Controls.OfType(Of FormLogin)())
 
-        Lanza(p, "OnKeyDown", New KeyEventArgs(Keys.F10))
+        Modales.Tecla(p, Keys.F10)
         Assert.False(USUARIO_LOGUEADO)
         Assert.True(Pantalla(Of FormLogin)().Visible)
 
@@ -50,10 +41,10 @@ Public Class SesionTests
     <Fact>
     Public Sub RestaurarMaximizarYCerrarLaVentana()
         Dim p = Principal()
-        Lanza(p.btnRestaurar, "OnClick", EventArgs.Empty)
+        Modales.Evento(p.btnRestaurar, "Click", EventArgs.Empty)
         Assert.Equal(New Drawing.Size(882, 549), p.Size)
         Assert.Same(p.btnMaximizar, p.pMax.Controls(0))
-        Lanza(p.btnMaximizar, "OnClick", EventArgs.Empty)
+        Modales.Evento(p.btnMaximizar, "Click", EventArgs.Empty)
         Assert.Equal(Screen.PrimaryScreen.WorkingArea.Size, p.Size)
         Assert.Same(p.btnRestaurar, p.pMax.Controls(0))
 
@@ -64,7 +55,7 @@ Public Class SesionTests
                                                     e.Cancel = True
                                                 End Sub
         AddHandler p.FormClosing, rehusa
-        Lanza(p.btnClose, "OnClick", EventArgs.Empty)
+        Modales.Evento(p.btnClose, "Click", EventArgs.Empty)
         RemoveHandler p.FormClosing, rehusa
         Assert.Equal(CloseReason.ApplicationExitCall, razon)
         Assert.True(p.Visible)
