@@ -38,6 +38,9 @@ folder() {
 wait_port() { for _ in $(seq 1 120); do (exec 3<>/dev/tcp/127.0.0.1/$1) 2>/dev/null && return 0; sleep 0.5; done; echo "port $1 did not open" >&2; return 1; }
 
 services() {
+  for p in 1433 8089 2525 5080; do
+    (exec 3<>/dev/tcp/127.0.0.1/$p) 2>/dev/null && { echo "port $p is already in use: stop what holds it" >&2; return 1; }
+  done
   dotnet "$top/stubs/bin/SqlServer/SqlServer.dll" --data "$run/sql" --port 1433 \
     --init "$top/db/Arrendamiento.sql" --catalogs $catalogs > "$run/sqlserver.log" 2>&1 &
   dotnet "$top/stubs/bin/Pac/Pac.dll" "$top/src/xslt40/cadenaoriginal_4_0.xslt" 8089 > "$run/pac.log" 2>&1 &
@@ -47,25 +50,26 @@ services() {
 }
 
 trap 'kill $(jobs -p) 2>/dev/null' EXIT
+trap 'exit 1' INT TERM
 build || { echo "0 passed, 1 failed"; exit 1; }
 hosts && folder && services || { echo "0 passed, 1 failed"; exit 1; }
 if [ "$mode" = test ]; then
   [ -n "${DISPLAY:-}" ] || { Xvfb :97 -screen 0 1366x768x24 >/dev/null 2>&1 & export DISPLAY=:97; sleep 1; }
-  xunit=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe)
-  mono "$xunit" "$top/tests/Arrendamiento.Tests/bin/Debug/net48/Arrendamiento.Tests.dll" -parallel none -noshadow \
-    -xml "$run/tests.xml" ${2:+-method "$2"}
-  rc=$?
-  if [ -f "$run/tests.xml" ]; then
-    python3 - "$run/tests.xml" <<'PY'
-import sys, xml.etree.ElementTree as E
+  xunit=${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe
+  timeout 900 mono "$xunit" "$top/tests/Arrendamiento.Tests/bin/Debug/net48/Arrendamiento.Tests.dll" -parallel none -noshadow \
+    -xml "$run/tests.xml" ${2:+-method "$2"} &
+  wait $!
+  # The counts come from the runner's report, so a runner that lingers after writing it costs nothing.
+  python3 - "$run/tests.xml" <<'PY'
+import os, sys, xml.etree.ElementTree as E
+if not os.path.exists(sys.argv[1]):
+    print("0 passed, 1 failed"); sys.exit(1)
 a = E.parse(sys.argv[1]).getroot().find('assembly')
 p, f = int(a.get('passed')), int(a.get('failed')) + int(a.get('errors', 0))
 print(f"{p} passed, {f} failed" + (f", {a.get('skipped')} skipped" if a.get('skipped', '0') != '0' else ''))
+sys.exit(1 if f or not p else 0)
 PY
-  else
-    echo "0 passed, 1 failed"
-  fi
-  exit $rc
 else
-  mono "$top/src/bin/Debug/net48/Arrendamiento.exe"
+  mono "$top/src/bin/Debug/net48/Arrendamiento.exe" &
+  wait $!
 fi
