@@ -305,8 +305,8 @@ Partial Public Class Arrendamiento
 							String.IsNullOrEmpty(DataReader("ClaveCatastral")),
 							String.Empty,
 							Replace(DataReader("ClaveCatastral"), "-", ""))
-							' Tipo 2 always adds a 002 transfer, even with no VAT. When IvaImporte
-							' > 0 the rate is Impuesto / 100, so 16 -> "0.160000".
+							' Tipo 2 always adds a 002 transfer, even with no VAT. The rate is
+							' Impuesto / 100, so 16 -> "0.160000".
 							descripcionConcepto.Base = Format(Math.Round(DataReader("Importe"), 2), "###0.00")
 							descripcionConcepto.Impuesto = "002"
 							descripcionConcepto.TipoFactor = "Tasa"
