@@ -54,7 +54,11 @@ trap 'exit 1' INT TERM
 build || { echo "0 passed, 1 failed"; exit 1; }
 hosts && folder && services || { echo "0 passed, 1 failed"; exit 1; }
 if [ "$mode" = test ]; then
-  [ -n "${DISPLAY:-}" ] || { Xvfb :97 -screen 0 1366x768x24 >/dev/null 2>&1 & export DISPLAY=:97; sleep 1; }
+  if [ -z "${DISPLAY:-}" ]; then
+    Xvfb :97 -screen 0 1366x768x24 >/dev/null 2>&1 & export DISPLAY=:97
+    # A new machine's first Xvfb takes a while to open its socket.
+    for _ in $(seq 1 60); do [ -S /tmp/.X11-unix/X97 ] && break; sleep 0.5; done
+  fi
   xunit=${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe
   timeout 900 mono "$xunit" "$top/tests/Arrendamiento.Tests/bin/Debug/net48/Arrendamiento.Tests.dll" -parallel none -noshadow \
     -xml "$run/tests.xml" ${2:+-method "$2"} &
