@@ -12,6 +12,7 @@ Public Class FormInmueble
 
     Private Sub FormInmueble_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         datosArrendamiento.listaInmuebles(gridInmuebles)
+        gridInmuebles_SelectionChanged(gridInmuebles, EventArgs.Empty)
     End Sub
 
     ''' <summary>
@@ -19,7 +20,8 @@ Public Class FormInmueble
     ''' again.
     ''' </summary>
     Private Sub gridInmuebles_SelectionChanged(sender As Object, e As EventArgs) Handles gridInmuebles.SelectionChanged
-        ' Mono's Rows.Add selects the first row before it holds its values: such a row is skipped.
+        ' Mono's Rows.Add selects the first row before it holds its values: such a row is skipped
+        ' here and shown once listaInmuebles has filled the grid.
         If gridInmuebles.SelectedRows.Count > 0 AndAlso gridInmuebles.CurrentRow.Cells("clId").Value IsNot Nothing Then
             Dim renglon As DataGridViewRow = gridInmuebles.CurrentRow
             ' The hidden clId column carries the key used by editarInmueble; CInt turns an empty
@@ -84,6 +86,7 @@ Public Class FormInmueble
                         End Using
                         ' Reloads the grid so the saved row appears, then locks the fields again.
                         datosArrendamiento.listaInmuebles(gridInmuebles)
+                        gridInmuebles_SelectionChanged(gridInmuebles, EventArgs.Empty)
                         HabilitaCampos(False)
                     Else
                         Using dialog = New FormMsgBox
@@ -103,6 +106,7 @@ Public Class FormInmueble
                             dialog.ShowDialog()
                         End Using
                         datosArrendamiento.listaInmuebles(gridInmuebles)
+                        gridInmuebles_SelectionChanged(gridInmuebles, EventArgs.Empty)
                         HabilitaCampos(False)
                     Else
                         Using dialog = New FormMsgBox

@@ -66,6 +66,17 @@ Public Class CatalogosTests
         Entrar("Juan Lopez")
         Principal().InmueblesToolStripMenuItem.PerformClick()
         Dim f = Pantalla(Of FormInmueble)()
+        ' The first property is shown as the screen opens, and Editar + Agregar change it.
+        Dim id = f.gridInmuebles("clId", 0).Value
+        Assert.Equal(f.gridInmuebles("clClave", 0).Value, f.txtClave.Text)
+        f.BtnEditar.PerformClick()
+        f.txtDomicilio.Text = "AV. MADERO 10, LOCAL " & Now.Ticks
+        Using d As New Dialogos
+            f.BtnGuardar.PerformClick()
+            Assert.Equal({"Inmueble editado correctamente"}, d.Mensajes)
+        End Using
+        Assert.Equal(f.txtDomicilio.Text, Modales.Valor("select Domicilio from TbaInmueblesDomicilio where Idinmueble = @p", id))
+
         Dim clave = "CAT-" & Now.Ticks
         f.BtnNuevo.PerformClick()
         f.txtClave.Text = clave
