@@ -1,6 +1,6 @@
 ' Stand-in for Microsoft SQL Server: runs T-SQL on SQLite, one database file per catalog. Statements
-' are parsed with ScriptDom; queries are rewritten (Rewriter) and run by SQLite; variables, IF/WHILE,
-' procedures, scalar functions and transactions are carried out here.
+' are parsed with ScriptDom; queries are rewritten (Rewriter) and run by SQLite; variables, procedures,
+' scalar functions and transactions are carried out here.
 Imports System.Globalization
 Imports Microsoft.Data.Sqlite
 Imports Microsoft.SqlServer.TransactSql.ScriptDom
@@ -39,7 +39,7 @@ Class Rowset
 End Class
 
 Class Engine
-	Public Db As SqliteConnection, TranCount As Integer, NoCount As Boolean
+	Public Db As SqliteConnection, TranCount As Integer
 	Dim Out As W, Depth As Integer, TxId As Long
 	ReadOnly Schema As New Dictionary(Of String, Dictionary(Of String, String))(StringComparer.OrdinalIgnoreCase)
 	ReadOnly Modules As New Dictionary(Of String, TSqlStatement)(StringComparer.OrdinalIgnoreCase)
@@ -58,24 +58,20 @@ Class Engine
 		Db.CreateCollation("NOCASE", Function(a As String, b As String) Spanish.Compare(a.TrimEnd(" "c), b.TrimEnd(" "c), CompareOptions.IgnoreCase))
 		Db.CreateFunction(Of Object, Object, Object)("tsql_add", AddressOf Add)
 		Db.CreateFunction(Of Object, Object)("upper", Function(s) If(TypeOf s Is String, CObj(CStr(s).ToUpperInvariant()), s))
-		Db.CreateFunction(Of Object, Object)("lower", Function(s) If(TypeOf s Is String, CObj(CStr(s).ToLowerInvariant()), s))
-		Db.CreateFunction(Of Object)("newid", Function() Guid.NewGuid().ToString().ToUpperInvariant())
 		Db.CreateFunction(Of Object)("db_name", Function() IO.Path.GetFileNameWithoutExtension(file))
-		Db.CreateFunction(Of Object, Object)("object_id", AddressOf ObjectId)
 		Db.CreateFunction(Of Object, Object, Boolean)("like", AddressOf SqlLike)
 		Run("PRAGMA busy_timeout=10000")
 		Run("PRAGMA journal_mode=WAL")
 	End Sub
 
 	Sub Close()
-		If TranCount > 0 Then Rollback(Nothing, False)
+		If TranCount > 0 Then Rollback(Nothing)
 		Db.Close()
 	End Sub
 
 	' A pooled connection handed out again (TDS reset flag) starts clean.
 	Sub Reset()
-		If TranCount > 0 Then Rollback(Nothing, False)
-		NoCount = False
+		If TranCount > 0 Then Rollback(Nothing)
 	End Sub
 
 	Shared Function Parse(sql As String) As TSqlScript
@@ -173,8 +169,7 @@ Class Engine
 		If TranCount = 0 Then Run("COMMIT") : w?.EnvTx(9, TxId)
 	End Sub
 
-	Sub Rollback(w As W, strict As Boolean)
-		If TranCount = 0 AndAlso strict Then Throw New TsqlError(3903, "The ROLLBACK TRANSACTION request has no corresponding BEGIN TRANSACTION.")
+	Sub Rollback(w As W)
 		If TranCount > 0 Then Run("ROLLBACK")
 		TranCount = 0
 		w?.EnvTx(10, TxId)
@@ -198,55 +193,10 @@ Class Engine
 				SaveModule(CType(s, ProcedureStatementBody).ProcedureReference.Name.BaseIdentifier.Value, "P", s)
 			Case TypeOf s Is FunctionStatementBody
 				SaveModule(CType(s, FunctionStatementBody).Name.BaseIdentifier.Value, "F", s)
-			Case TypeOf s Is ExecuteStatement : DoExec(CType(s, ExecuteStatement), sc)
-			Case TypeOf s Is DeclareVariableStatement
-				For Each d In CType(s, DeclareVariableStatement).Declarations
-					sc.Put(d.VariableName.Value, If(d.Value Is Nothing, Nothing, Eval(d.Value, sc)), Rewriter.TypeName(d.DataType))
-				Next
-			Case TypeOf s Is SetVariableStatement
-				Dim v = CType(s, SetVariableStatement)
-				sc.Get(v.Variable.Name)
-				sc.Put(v.Variable.Name, Eval(v.Expression, sc))
-			Case TypeOf s Is IfStatement
-				Dim i = CType(s, IfStatement)
-				If Truth(i.Predicate, sc) Then
-					Exec(i.ThenStatement, sc)
-				ElseIf i.ElseStatement IsNot Nothing Then
-					Exec(i.ElseStatement, sc)
-				End If
-			Case TypeOf s Is WhileStatement
-				Dim i = CType(s, WhileStatement)
-				While Not sc.Returned AndAlso Truth(i.Predicate, sc) : Exec(i.Statement, sc) : End While
 			Case TypeOf s Is BeginEndBlockStatement : ExecList(CType(s, BeginEndBlockStatement).StatementList.Statements, sc)
 			Case TypeOf s Is ReturnStatement
 				Dim e = CType(s, ReturnStatement).Expression
 				sc.Result = If(e Is Nothing, Nothing, Eval(e, sc)) : sc.Returned = True
-			Case TypeOf s Is BeginTransactionStatement : Begin(Out)
-			Case TypeOf s Is CommitTransactionStatement : Commit(Out)
-			Case TypeOf s Is RollbackTransactionStatement : Rollback(Out, True)
-			Case TypeOf s Is PredicateSetStatement
-				Dim p = CType(s, PredicateSetStatement)
-				If p.Options.HasFlag(SetOptions.NoCount) Then NoCount = p.IsOn
-			Case TypeOf s Is DropProcedureStatement, TypeOf s Is DropFunctionStatement
-				For Each o In CType(s, DropObjectsStatement).Objects
-					Modules.Remove(o.BaseIdentifier.Value)
-					Dim k As New Scope : k.Put("@n", o.BaseIdentifier.Value)
-					If ObjectId(o.BaseIdentifier.Value) IsNot Nothing Then Query("DELETE FROM tsql_modules WHERE name = @n", k)
-				Next
-			Case TypeOf s Is CreateIndexStatement
-				Dim c = CType(s, CreateIndexStatement)
-				Run($"CREATE {If(c.Unique, "UNIQUE ", "")}INDEX [{c.Name.Value}] ON [{c.OnName.BaseIdentifier.Value}] (" &
-					String.Join(", ", c.Columns.Select(Function(x) "[" & x.Column.MultiPartIdentifier.Identifiers.Last().Value & "]")) & ")")
-			Case TypeOf s Is AlterTableAddTableElementStatement
-				Dim a = CType(s, AlterTableAddTableElementStatement), rw As New Rewriter(s, Me, sc)
-				For Each c In a.Definition.ColumnDefinitions
-					Run($"ALTER TABLE [{a.SchemaObjectName.BaseIdentifier.Value}] ADD COLUMN {ColumnDef(c, rw)}")
-				Next
-				Schema.Clear()
-			Case TypeOf s Is AlterTableStatement, TypeOf s Is SetIdentityInsertStatement, TypeOf s Is UseStatement,
-				 TypeOf s Is PrintStatement, TypeOf s Is CreateDatabaseStatement, TypeOf s Is SetTransactionIsolationLevelStatement,
-				 TypeOf s Is SetOnOffStatement, TypeOf s Is GrantStatement
-				' nothing to do on SQLite
 			Case Else
 				Query(New Rewriter(s, Me, sc).Sql(s), sc)
 				Schema.Clear()
@@ -255,43 +205,16 @@ Class Engine
 
 	' The DONE (DONEINPROC inside procedures) after one statement.
 	Sub Done(count As Long, cmd As Integer)
-		Out?.Done(If(Depth > 0, &HFF, &HFD), 1 Or If(NoCount AndAlso cmd <> &HC1, 0, &H10), count, cmd)
+		Out?.Done(If(Depth > 0, &HFF, &HFD), &H11, count, cmd)
 	End Sub
 
 	Sub DoSelect(s As SelectStatement, sc As Scope)
-		Dim rw As New Rewriter(s, Me, sc), qs = Rewriter.FirstSpec(s.QueryExpression)
+		Dim rw As New Rewriter(s, Me, sc)
 		Dim rs = Query(rw.Sql(s), sc)
-		Dim sets = If(qs Is Nothing, New List(Of SelectSetVariable), qs.SelectElements.OfType(Of SelectSetVariable)().ToList())
-		If sets.Count > 0 Then ' SELECT @x = ...: the last row sets the variables
-			If rs.Rows.Count > 0 Then
-				For i = 0 To sets.Count - 1 : sc.Put(sets(i).Variable.Name, rs.Rows.Last()(i)) : Next
-			End If
-			Return
-		End If
 		If Out Is Nothing Then Return
 		rw.Hint(s.QueryExpression, rs)
 		Out.Rowset(Col.Build(rs), rs.Rows)
 		Done(rs.Rows.Count, &HC1)
-	End Sub
-
-	Sub DoExec(s As ExecuteStatement, sc As Scope)
-		Dim spec = s.ExecuteSpecification, ent = TryCast(spec.ExecutableEntity, ExecutableProcedureReference)
-		If ent Is Nothing Then Throw New TsqlError(50000, "EXEC of a string is not supported here.")
-		Dim args = ent.Parameters.Select(Function(p) New Param With {.Name = p.Variable?.Name, .Value = Eval(p.ParameterValue, sc), .Output = p.IsOutput}).ToList()
-		Depth += 1
-		Dim inner As Scope
-		Try
-			inner = CallProc(ent.ProcedureReference.ProcedureReference.Name.BaseIdentifier.Value, args)
-		Finally
-			Depth -= 1
-		End Try
-		For i = 0 To args.Count - 1
-			Dim v = TryCast(ent.Parameters(i).ParameterValue, VariableReference)
-			If args(i).Output AndAlso v IsNot Nothing Then sc.Put(v.Name, args(i).Value)
-		Next
-		If spec.Variable IsNot Nothing Then sc.Put(spec.Variable.Name, If(inner.Result, 0))
-		Out?.ReturnStatus(CInt(Conv.ToLong(If(inner.Result, 0))))
-		Out?.Done(&HFE, 1, 0)
 	End Sub
 
 	' Runs a stored procedure with arguments by name or position; output arguments get their values back.
@@ -408,10 +331,6 @@ Class Engine
 	Function Eval(e As ScalarExpression, sc As Scope) As Object
 		Dim rows = Query("SELECT " & New Rewriter(e, Me, sc).Text(e), sc).Rows
 		Return If(rows.Count = 0, Nothing, rows(0)(0))
-	End Function
-
-	Function Truth(b As BooleanExpression, sc As Scope) As Boolean
-		Return CLng(Query("SELECT CASE WHEN " & New Rewriter(b, Me, sc).Text(b) & " THEN 1 ELSE 0 END", sc).Rows(0)(0)) = 1
 	End Function
 
 	Function ColumnType(table As String, col As String) As String

@@ -1,7 +1,6 @@
 ' Stand-in for Microsoft SQL Server: turns a parsed T-SQL fragment into SQLite's SQL by editing its
-' tokens (TOP, ISNULL, GETDATE, SCOPE_IDENTITY, @@IDENTITY, CAST/CONVERT, + on strings, dbo., COLLATE,
-' N'', table hints, DELETE without FROM, UPDATE/DELETE ... FROM), and tells the T-SQL type of
-' select-list expressions.
+' tokens (TOP, ISNULL, GETDATE, SCOPE_IDENTITY, CAST, + on strings, dbo., COLLATE, N'', DELETE
+' without FROM, UPDATE ... FROM), and tells the T-SQL type of select-list expressions.
 Imports System.Text
 Imports Microsoft.SqlServer.TransactSql.ScriptDom
 
@@ -64,15 +63,15 @@ Class Rewriter
 		Prefix(f.FirstTokenIndex, before) : Suffix(f.LastTokenIndex, after)
 	End Sub
 
-	' The statement's SQLite text; UPDATE/DELETE with a FROM clause become a rowid match on the join.
+	' The statement's SQLite text; an UPDATE with a FROM clause becomes a rowid match on the join.
 	Function Sql(s As TSqlStatement) As String
-		Dim u = TryCast(s, UpdateStatement), d = TryCast(s, DeleteStatement)
-		Dim from = If(u IsNot Nothing, u.UpdateSpecification.FromClause, d?.DeleteSpecification.FromClause)
+		Dim u = TryCast(s, UpdateStatement)
+		Dim from = u?.UpdateSpecification.FromClause
 		If from Is Nothing Then Return Text(s)
-		Dim target = CType(If(u IsNot Nothing, u.UpdateSpecification.Target, d.DeleteSpecification.Target), NamedTableReference).SchemaObject.BaseIdentifier.Value
-		Dim where = If(u IsNot Nothing, u.UpdateSpecification.WhereClause, d.DeleteSpecification.WhereClause)
+		Dim target = CType(u.UpdateSpecification.Target, NamedTableReference).SchemaObject.BaseIdentifier.Value
+		Dim where = u.UpdateSpecification.WhereClause
 		Dim cond = If(where Is Nothing, "", Text(where.SearchCondition))
-		Dim sets = If(u Is Nothing, New List(Of AssignmentSetClause), u.UpdateSpecification.SetClauses.OfType(Of AssignmentSetClause)().ToList())
+		Dim sets = u.UpdateSpecification.SetClauses.OfType(Of AssignmentSetClause)().ToList()
 		Dim cols = String.Join(", ", sets.Select(Function(c) "[" & c.Column.MultiPartIdentifier.Identifiers.Last().Value & "]"))
 		Dim vals = String.Join(", ", sets.Select(Function(c) Text(c.NewValue)))
 		' the FROM entry that the target names, by alias or by table name
@@ -80,14 +79,8 @@ Class Rewriter
 		from.Accept(New Collector With {.L = ft})
 		Dim m = ft.FirstOrDefault(Function(x) String.Equals(x.Nick, target, StringComparison.OrdinalIgnoreCase))
 		If m.Name Is Nothing Then m = ft.FirstOrDefault(Function(x) String.Equals(x.Name, target, StringComparison.OrdinalIgnoreCase))
-		If m.Name Is Nothing Then ' the target is not in FROM: the WHERE clause ties them
-			Dim q = $"{Text(from)}{If(cond = "", "", " WHERE " & cond)}"
-			If d IsNot Nothing Then Return $"DELETE FROM [{target}] WHERE EXISTS (SELECT 1 {q})"
-			Return $"UPDATE [{target}] SET ({cols}) = (SELECT {vals} {q}) WHERE EXISTS (SELECT 1 {q})"
-		End If
 		Dim real = m.Name, nick = If(m.Nick, m.Name)
 		Dim keys = $"SELECT [{nick}].rowid {Text(from)}{If(cond = "", "", " WHERE " & cond)}"
-		If d IsNot Nothing Then Return $"DELETE FROM [{real}] WHERE rowid IN ({keys})"
 		Return $"UPDATE [{real}] AS tsql_u SET ({cols}) = (SELECT {vals} {Text(from)} WHERE [{nick}].rowid = tsql_u.rowid{If(cond = "", "", " AND (" & cond & ")")}) WHERE tsql_u.rowid IN ({keys})"
 	End Function
 
@@ -100,7 +93,7 @@ Class Rewriter
 	End Sub
 
 	Public Overrides Sub Visit(node As FunctionCall)
-		Dim ni = node.FunctionName.FirstTokenIndex, ps = node.Parameters
+		Dim ni = node.FunctionName.FirstTokenIndex
 		If node.CallTarget IsNot Nothing Then ' dbo.f(...): a scalar function of the database
 			Del(node.FirstTokenIndex, ni - 1)
 			Eng.EnsureFunction(node.FunctionName.Value)
@@ -109,40 +102,13 @@ Class Rewriter
 		Dim fn = node.FunctionName.Value.ToUpperInvariant()
 		Select Case fn
 			Case "ISNULL" : Rep(ni) = "ifnull"
-			Case "GETDATE", "SYSDATETIME", "GETUTCDATE" : Del(node.FirstTokenIndex, node.LastTokenIndex) : Prefix(node.FirstTokenIndex, NowSql)
+			Case "GETDATE" : Del(node.FirstTokenIndex, node.LastTokenIndex) : Prefix(node.FirstTokenIndex, NowSql)
 			Case "SCOPE_IDENTITY" : Rep(ni) = "last_insert_rowid"
-			Case "LEN" : Rep(ni) = "length" : If ps.Count > 0 Then Wrap(ps(0), "rtrim(", ")")
-			Case "SUBSTRING" : Rep(ni) = "substr"
-			Case "YEAR", "MONTH", "DAY"
-				Rep(ni) = "CAST(strftime" : Prefix(ps(0).FirstTokenIndex, If(fn = "YEAR", "'%Y', ", If(fn = "MONTH", "'%m', ", "'%d', ")))
-				Suffix(node.LastTokenIndex, " AS INTEGER)")
-		End Select
-	End Sub
-
-	Public Overrides Sub Visit(node As ParameterlessCall)
-		If node.ParameterlessCallType = ParameterlessCallType.CurrentTimestamp Then Del(node.FirstTokenIndex, node.LastTokenIndex) : Prefix(node.FirstTokenIndex, NowSql)
-	End Sub
-
-	Public Overrides Sub Visit(node As GlobalVariableExpression)
-		Select Case node.Name.ToUpperInvariant()
-			Case "@@IDENTITY" : Rep(node.FirstTokenIndex) = "last_insert_rowid()"
-			Case "@@ROWCOUNT" : Rep(node.FirstTokenIndex) = "changes()"
-			Case "@@ERROR" : Rep(node.FirstTokenIndex) = "0"
-			Case "@@TRANCOUNT" : Rep(node.FirstTokenIndex) = Eng.TranCount.ToString()
 		End Select
 	End Sub
 
 	Public Overrides Sub Visit(node As CastCall)
 		Rep(node.DataType.FirstTokenIndex) = Lite(node.DataType) : Del(node.DataType.FirstTokenIndex + 1, node.DataType.LastTokenIndex)
-		Retype(node, node.DataType)
-	End Sub
-
-	' CONVERT(type, x[, style]) becomes CAST(x AS type).
-	Public Overrides Sub Visit(node As ConvertCall)
-		Rep(node.FirstTokenIndex) = "CAST"
-		Del(node.DataType.FirstTokenIndex, node.Parameter.FirstTokenIndex - 1)
-		Del(node.Parameter.LastTokenIndex + 1, node.LastTokenIndex - 1)
-		Suffix(node.Parameter.LastTokenIndex, " AS " & Lite(node.DataType))
 		Retype(node, node.DataType)
 	End Sub
 
@@ -172,16 +138,6 @@ Class Rewriter
 		If node.Identifiers.Count > 1 Then Del(node.FirstTokenIndex, node.BaseIdentifier.FirstTokenIndex - 1)
 	End Sub
 
-	Public Overrides Sub Visit(node As NamedTableReference)
-		If node.TableHints.Count = 0 Then Return
-		Dim last = If(node.Alias IsNot Nothing, node.Alias.LastTokenIndex, node.SchemaObject.LastTokenIndex)
-		Del(last + 1, node.LastTokenIndex)
-	End Sub
-
-	Public Overrides Sub Visit(node As SelectSetVariable)
-		Del(node.FirstTokenIndex, node.Expression.FirstTokenIndex - 1)
-	End Sub
-
 	Public Overrides Sub Visit(node As AssignmentSetClause)
 		Dim ids = node.Column?.MultiPartIdentifier?.Identifiers
 		If ids IsNot Nothing AndAlso ids.Count > 1 Then Del(node.Column.FirstTokenIndex, ids.Last().FirstTokenIndex - 1)
@@ -196,7 +152,7 @@ Class Rewriter
 
 	' Gives hints (T-SQL types) for the select-list expressions, and SQL Server's empty name to unnamed ones.
 	Sub Hint(q As QueryExpression, rs As Rowset)
-		Dim qs = FirstSpec(q)
+		Dim qs = TryCast(q, QuerySpecification)
 		If qs Is Nothing OrElse qs.SelectElements.Count <> rs.Names.Length Then Return
 		For i = 0 To rs.Names.Length - 1
 			Dim e = TryCast(qs.SelectElements(i), SelectScalarExpression)
@@ -206,35 +162,18 @@ Class Rewriter
 		Next
 	End Sub
 
-	Shared Function FirstSpec(q As QueryExpression) As QuerySpecification
-		While q IsNot Nothing AndAlso TypeOf q IsNot QuerySpecification
-			q = If(TypeOf q Is BinaryQueryExpression, CType(q, BinaryQueryExpression).FirstQueryExpression, TryCast(q, QueryParenthesisExpression)?.QueryExpression)
-		End While
-		Return CType(q, QuerySpecification)
-	End Function
-
 	Function InferType(e As ScalarExpression) As String
 		Select Case True
 			Case TypeOf e Is CastCall : Return TypeName(CType(e, CastCall).DataType)
-			Case TypeOf e Is ConvertCall : Return TypeName(CType(e, ConvertCall).DataType)
 			Case TypeOf e Is ColumnReferenceExpression : Return ColumnType(CType(e, ColumnReferenceExpression))
 			Case TypeOf e Is ParenthesisExpression : Return InferType(CType(e, ParenthesisExpression).Expression)
 			Case TypeOf e Is UnaryExpression : Return InferType(CType(e, UnaryExpression).Expression)
-			Case TypeOf e Is CoalesceExpression : Return InferType(CType(e, CoalesceExpression).Expressions(0))
 			Case TypeOf e Is SearchedCaseExpression : Return InferType(CType(e, SearchedCaseExpression).WhenClauses(0).ThenExpression)
-			Case TypeOf e Is SimpleCaseExpression : Return InferType(CType(e, SimpleCaseExpression).WhenClauses(0).ThenExpression)
-			Case TypeOf e Is IIfCall : Return InferType(CType(e, IIfCall).ThenExpression)
 			Case TypeOf e Is StringLiteral : Return "nvarchar"
 			Case TypeOf e Is IntegerLiteral : Return "int"
-			Case TypeOf e Is MoneyLiteral : Return "money"
-			Case TypeOf e Is NumericLiteral
-				Dim v = CType(e, Literal).Value
-				Return $"decimal(38,{If(v.Contains("."), v.Length - v.IndexOf("."c) - 1, 0)})"
 			Case TypeOf e Is VariableReference : Return Sc.Types.GetValueOrDefault(CType(e, VariableReference).Name)
-			Case TypeOf e Is GlobalVariableExpression : Return If(CType(e, GlobalVariableExpression).Name.ToUpperInvariant() = "@@IDENTITY", "decimal(38,0)", "int")
-			Case TypeOf e Is LeftFunctionCall, TypeOf e Is RightFunctionCall : Return "nvarchar"
 			Case TypeOf e Is ScalarSubquery
-				Dim el = TryCast(FirstSpec(CType(e, ScalarSubquery).QueryExpression)?.SelectElements(0), SelectScalarExpression)
+				Dim el = TryCast(TryCast(CType(e, ScalarSubquery).QueryExpression, QuerySpecification)?.SelectElements(0), SelectScalarExpression)
 				Return If(el Is Nothing, Nothing, InferType(el.Expression))
 			Case TypeOf e Is BinaryExpression
 				Dim b = CType(e, BinaryExpression), x = InferType(b.FirstExpression), y = InferType(b.SecondExpression)
@@ -249,11 +188,11 @@ Class Rewriter
 				Dim f = CType(e, FunctionCall)
 				If f.CallTarget IsNot Nothing Then Return Eng.FunctionType(f.FunctionName.Value)
 				Select Case f.FunctionName.Value.ToUpperInvariant()
-					Case "ISNULL", "SUM", "MIN", "MAX", "ABS", "ROUND", "AVG", "FLOOR", "CEILING" : Return If(f.Parameters.Count > 0, InferType(f.Parameters(0)), Nothing)
-					Case "COUNT", "LEN", "CHARINDEX", "YEAR", "MONTH", "DAY", "DATEDIFF", "DATEPART" : Return "int"
-					Case "GETDATE", "SYSDATETIME", "GETUTCDATE", "DATEADD" : Return "datetime"
+					Case "ISNULL", "SUM", "MAX", "ROUND" : Return If(f.Parameters.Count > 0, InferType(f.Parameters(0)), Nothing)
+					Case "COUNT" : Return "int"
+					Case "GETDATE" : Return "datetime"
 					Case "SCOPE_IDENTITY" : Return "decimal(38,0)"
-					Case "UPPER", "LOWER", "LTRIM", "RTRIM", "TRIM", "SUBSTRING", "REPLACE", "CONCAT", "NEWID" : Return "nvarchar"
+					Case "UPPER", "LTRIM", "RTRIM" : Return "nvarchar"
 				End Select
 		End Select
 		Return Nothing

@@ -150,7 +150,7 @@ Class TdsConnection
 			Select Case req
 				Case 5 : Eng.Begin(w)
 				Case 7 : Eng.Commit(w)
-				Case 8 : Eng.Rollback(w, False)
+				Case 8 : Eng.Rollback(w)
 			End Select
 			w.Done(&HFD, 0, 0)
 		Catch ex As Exception
