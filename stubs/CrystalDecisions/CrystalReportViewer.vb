@@ -7,8 +7,6 @@ Namespace CrystalDecisions.Windows.Forms
 
     Public Enum ToolPanelViewType
         None = 0
-        GroupTree = 1
-        ParameterPanel = 2
     End Enum
 
     Public Class CrystalReportViewer
@@ -24,7 +22,7 @@ Namespace CrystalDecisions.Windows.Forms
         Public Property ShowLogo As Boolean = True
         Public Property ShowParameterPanelButton As Boolean = True
         Public Property ShowTextSearchButton As Boolean = True
-        Public Property ToolPanelView As ToolPanelViewType = ToolPanelViewType.GroupTree
+        Public Property ToolPanelView As ToolPanelViewType
 
         Public Sub New()
             Controls.Add(page)

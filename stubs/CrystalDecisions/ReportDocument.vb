@@ -86,7 +86,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
     Public Class ParameterFieldDefinition
         Implements IParameterField
 
-        Public Property Name As String Implements IParameterField.Name
+        Public Property Name As String
         ''' <summary>Subreport the parameter belongs to; empty for the main report.</summary>
         Public Property ReportName As String
         Public Property CurrentValue As Object
@@ -101,7 +101,6 @@ Namespace CrystalDecisions.CrystalReports.Engine
     End Class
 
     Public Class Section
-        Public Property Name As String
     End Class
 
     Public Class Sections

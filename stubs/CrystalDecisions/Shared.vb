@@ -4,12 +4,10 @@
 Namespace CrystalDecisions.Shared
 
     Public Enum ExportDestinationType
-        NoDestination = 0
         DiskFile = 1
     End Enum
 
     Public Enum ExportFormatType
-        NoFormat = 0
         PortableDocFormat = 5
     End Enum
 
@@ -27,23 +25,18 @@ Namespace CrystalDecisions.Shared
     Public Class PdfRtfWordFormatOptions
     End Class
 
-    ''' <summary>A report's database logon: server, database, user and password.</summary>
+    ''' <summary>A report's database logon: server and database (user and password are not kept).</summary>
     Public Class ConnectionInfo
         Public Property ServerName As String = ""
         Public Property DatabaseName As String = ""
-        Public Property UserID As String = ""
-        Public Property Password As String = ""
 
         Public Sub SetConnection(server As String, database As String, user As String, password As String)
             ServerName = server
             DatabaseName = database
-            UserID = user
-            Me.Password = password
         End Sub
     End Class
 
     Public Interface IParameterField
-        ReadOnly Property Name As String
     End Interface
 
     Public Class RequestContext

@@ -7,9 +7,7 @@ Imports System.IO
 Namespace Gma.QrCodeNet.Encoding.Windows.Render
 
     Public Enum QuietZoneModules
-        Zero = 0
         Two = 2
-        Four = 4
     End Enum
 
     Public Class FixedModuleSize

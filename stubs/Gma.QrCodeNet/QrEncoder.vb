@@ -5,9 +5,6 @@ Imports QRCoder
 Namespace Gma.QrCodeNet.Encoding
 
     Public Enum ErrorCorrectionLevel
-        L
-        M
-        Q
         H
     End Enum
 

@@ -3,13 +3,10 @@ Imports System.Drawing
 
 Namespace MaterialSkin
     Public Class ColorScheme
-        Public ReadOnly PrimaryColor, DarkPrimaryColor, LightPrimaryColor, AccentColor, TextColor As Color
+        Public ReadOnly PrimaryColor, TextColor As Color
 
         Public Sub New(primary As Primary, darkPrimary As Primary, lightPrimary As Primary, accent As Accent, textShade As TextShade)
             PrimaryColor = Color.FromArgb(255, Color.FromArgb(primary))
-            DarkPrimaryColor = Color.FromArgb(255, Color.FromArgb(darkPrimary))
-            LightPrimaryColor = Color.FromArgb(255, Color.FromArgb(lightPrimary))
-            AccentColor = Color.FromArgb(255, Color.FromArgb(accent))
             TextColor = Color.FromArgb(255, Color.FromArgb(textShade))
         End Sub
     End Class

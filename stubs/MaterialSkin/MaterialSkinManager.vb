@@ -3,7 +3,6 @@ Namespace MaterialSkin
     Public Class MaterialSkinManager
         Public Enum Themes
             LIGHT
-            DARK
         End Enum
 
         Public Shared ReadOnly Property Instance As New MaterialSkinManager
