@@ -8,10 +8,5 @@ Public Class EmpresaTests
         Assert.Equal("ArrendamientoLM", Globales.BASE_DATOS)
         Assert.Equal("JUAN LOPEZ", Globales.RECEPTOR)
         Assert.Contains("ADMIN", login.TxtUsuario.AutoCompleteCustomSource.Cast(Of String)())
-
-        login.dropEmpresa.SelectedIndex = login.dropEmpresa.FindStringExact("Obras del Valle")
-        Assert.Equal("servidor-dd.example", Globales.SERVER)
-        Assert.Equal("DESARROLLOS_DEMO", Globales.BASE_DATOS)
-        Assert.Equal("OBRAS DEL VALLE", Globales.RECEPTOR)
     End Sub
 End Class

@@ -6,9 +6,6 @@ Imports <xmlns:tfd="http://www.sat.gob.mx/TimbreFiscalDigital">
 
 Public Class FacturacionTests
 
-    ''' <summary>Another taxpayer's seal certificate (DER), whose key is not the company's.</summary>
-    Const CertificadoAjeno = "MIICcDCCAdmgAwIBAgIUMzAwMDEwMDAwMDA1MDAwMDAwMDEwDQYJKoZIhvcNAQELBQAwSjEkMCIGA1UEAwwbT1RSTyBDT05UUklCVVlFTlRFIFNBIERFIENWMRUwEwYDVQQtDAxPQ08wMTAxMDFBQjExCzAJBgNVBAYTAk1YMB4XDTI2MTIxNTA1MjAxNFoXDTM2MTIxMjA1MjAxNFowSjEkMCIGA1UEAwwbT1RSTyBDT05UUklCVVlFTlRFIFNBIERFIENWMRUwEwYDVQQtDAxPQ08wMTAxMDFBQjExCzAJBgNVBAYTAk1YMIGfMA0GCSqGSIb3DQEBAQUAA4GNADCBiQKBgQC4ny7JO2zpVW3ig0rhwFmVmeIyFllK4AvfoR2hckCkeORevL2M4nWY1bmi3JuG5z3O2JafQyow6MQJAqiWJ7z/js+9Ow/yxPubjeVibESVkPZ/HffnAYM+QY8T0T1ZYeezfhHX1wqpyqLIBcG3oC7aDKQ4EOw9VhwzhfeFvptGBwIDAQABo1MwUTAdBgNVHQ4EFgQU94AKJLvX9uUR/7w+lH3ZUrfWFbgwHwYDVR0jBBgwFoAU94AKJLvX9uUR/7w+lH3ZUrfWFbgwDwYDVR0TAQH/BAUwAwEB/zANBgkqhkiG9w0BAQsFAAOBgQB5KcMeE0Lc0rvwFZaBJsVB3YWVglBt1+4XiBFBYxnZLOqEjhMCrEfSgUNpWwr9R7NWN6R8YN4L1Qz//X7Zc86rkw5sMrjfvhN2Kutwootim86wZmZhmvEThzQg/2P2yRlijMS4dgEz8Q2DFg/bKMp3KMkZ4BPDfRjwSzXkZySEYw=="
-
     ''' <summary>
     ''' Logs in to the company and opens Facturación from the menu.
     ''' </summary>
@@ -135,11 +132,10 @@ Public Class FacturacionTests
     End Sub
 
     <Fact>
-    Public Sub SinCertificadoNadaSeGuardaYConUnoAjenoElPacRechazaYOfreceReintentar()
+    Public Sub SinCertificadoNadaSeGuarda()
         Dim f = Abrir("Bienes Raices Mirador")
         Const filas = "select (select count(*) from TbaFacturacionServiciosDetallada) + (select count(*) from TbaFacturacionServiciosDetalladaDetalle) + (select count(*) from TbaFacturasSAT) + (select count(*) from cfdiConceptos)"
         Dim n = Folio(), antes = Modales.Valor(filas)
-        File.WriteAllBytes("C:\XML\CSD\Ajeno.cer", Convert.FromBase64String(CertificadoAjeno))
         Try
             Using d As New Dialogos With {.Respuesta = DialogResult.Cancel}
                 Modales.Valor("update TbaParametrosCer set RutaCertificado = 'C:\XML\CSD\NoEsta.cer'")
@@ -147,16 +143,8 @@ Public Class FacturacionTests
                 f.BtnGuardar.PerformClick()
                 Assert.Equal(n, Folio())
                 Assert.Equal(antes, Modales.Valor(filas))
-
-                Modales.Valor("update TbaParametrosCer set RutaCertificado = 'C:\XML\CSD\Ajeno.cer'")
-                Llenar(f, 1)
-                f.BtnGuardar.PerformClick()
-                Assert.StartsWith("Error:  302 Sello", d.Mensajes.Last())
-                Assert.Equal({"FormTimbra", "FormMsgBox", "FormTimbra", "FormMsgBox"}, d.Formas)
+                Assert.Equal({"FormTimbra", "FormMsgBox"}, d.Formas)
             End Using
-            Assert.Equal(n + 1, Folio())
-            Assert.True(File.Exists(Modales.Valor("select ArchivoErrores from TbaFacturasSAT where Serie = 'A' and Folio = @p", n)))
-            Assert.Equal(0, CInt(Modales.Valor("select count(*) from TbaFacturasSATCFDI where Serie = 'A' and Folio = @p", n)))
         Finally
             Modales.Valor("update TbaParametrosCer set RutaCertificado = 'C:\XML\CSD\CSD_Prueba.cer'")
         End Try

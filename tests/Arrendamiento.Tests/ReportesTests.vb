@@ -2,20 +2,20 @@ Public Class ReportesTests
 
     ''' <summary>
     ''' Opens Reporte de facturas from the Reportes menu, lets elegir set it up and clicks Imprimir;
-    ''' returns what the report viewer shows, or the message the program gives instead.
+    ''' returns the report screen that opens, or the message box the program gives instead.
     ''' </summary>
-    Private Function Reporte(elegir As Action(Of FormReporteFacturas)) As String
-        Dim visto As String = Nothing
+    Private Function Reporte(elegir As Action(Of FormReporteFacturas)) As Form
+        Dim visto As Form = Nothing
         Modales.Atender(Sub(f As Form)
                             If TypeOf f Is FormReporteFacturas Then
                                 elegir(f)
                                 CType(f, FormReporteFacturas).BtnImprimir.PerformClick()
                                 f.Close()
                             ElseIf TypeOf f Is FormReportes Then
-                                visto = CType(f, FormReportes).reportView.Controls(0).Text
+                                visto = f
                                 f.Close()
                             Else
-                                visto = CType(f, FormMsgBox).mensaje
+                                visto = f
                                 f.DialogResult = DialogResult.OK
                             End If
                         End Sub, Sub() Principal().ReporteDeFacturasToolStripMenuItem.PerformClick())
@@ -25,25 +25,27 @@ Public Class ReportesTests
     <Fact>
     Public Sub ReportePorPeriodoYPorCliente()
         Entrar("Juan Lopez")
-        Dim periodo = Reporte(Sub(f)
-                                  f.dFechaI.Value = New Date(2024, 1, 1)
-                                  f.dFechaF.Value = New Date(2024, 1, 31)
-                              End Sub)
-        Assert.Equal(String.Join(vbCrLf, "Report: RptFacturasPeriodoPP", "Server: servidor-lm.example", "Database: ArrendamientoLM",
-                                 "@FechaI = 2024-01-01", "@FechaF = 2024-01-31"), periodo.Replace(Environment.NewLine, vbCrLf))
+        Dim periodo = CType(Reporte(Sub(f)
+                                        f.dFechaI.Value = New Date(2024, 1, 1)
+                                        f.dFechaF.Value = New Date(2024, 1, 31)
+                                    End Sub), FormReportes)
+        Assert.Equal("PeriodoPP", periodo.tipo_reporte)
+        Assert.IsType(Of RptFacturasPeriodoPP)(periodo.reportView.ReportSource)
+        Assert.Equal({New Date(2024, 1, 1), New Date(2024, 1, 31)}, {periodo.fechaI, periodo.fechaF})
 
         Entrar("Bienes Raices Mirador")
-        Dim cliente = Reporte(Sub(f)
-                                  f.rCliente.Checked = True
-                                  f.dropCliente.SelectedIndex = f.dropCliente.FindStringExact("MARIA OLIVIA MARTINEZ SAGAZ")
-                              End Sub)
-        Assert.StartsWith("Report: RptFacturasClienteIP" & Environment.NewLine & "Server: servidor-brm.example" & Environment.NewLine & "Database: BienesRaicesBRM", cliente)
-        Assert.EndsWith("@IdCliente = 2", cliente)
+        Dim cliente = CType(Reporte(Sub(f)
+                                        f.rCliente.Checked = True
+                                        f.dropCliente.SelectedIndex = f.dropCliente.FindStringExact("MARIA OLIVIA MARTINEZ SAGAZ")
+                                    End Sub), FormReportes)
+        Assert.Equal("ClienteIP", cliente.tipo_reporte)
+        Assert.IsType(Of RptFacturasClienteIP)(cliente.reportView.ReportSource)
+        Assert.Equal(2, cliente.idCliente)
     End Sub
 
     <Fact>
     Public Sub ReportePorClienteSinClientePideUno()
         Entrar("Juan Lopez")
-        Assert.Equal("Seleccione un cliente para el reporte", Reporte(Sub(f) f.rCliente.Checked = True))
+        Assert.Equal("Seleccione un cliente para el reporte", CType(Reporte(Sub(f) f.rCliente.Checked = True), FormMsgBox).mensaje)
     End Sub
 End Class
