@@ -58,6 +58,8 @@ if [ "$mode" = test ]; then
     Xvfb :97 -screen 0 1366x768x24 >/dev/null 2>&1 & export DISPLAY=:97
     # A new machine's first Xvfb takes a while to open its socket.
     for _ in $(seq 1 60); do [ -S /tmp/.X11-unix/X97 ] && break; sleep 0.5; done
+    # A window manager gives the program's window the keyboard, as on a desktop.
+    twm >/dev/null 2>&1 &
   fi
   xunit=${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe
   timeout 900 mono "$xunit" "$top/tests/Arrendamiento.Tests/bin/Debug/net48/Arrendamiento.Tests.dll" -parallel none -noshadow \
