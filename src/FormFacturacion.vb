@@ -93,6 +93,13 @@ Public Class FormFacturacion
             End If
         End If
     End Sub
+    ''' <summary>
+    ''' Under Mono the Enter character that follows each KeyDown above reaches the combo's text box,
+    ''' which drops the selection while the item still shows; it is consumed here.
+    ''' </summary>
+    Private Sub drop_KeyPress(sender As Object, e As KeyPressEventArgs) Handles dropClientes.KeyPress, dropCondicion.KeyPress, dropUSOCFDI.KeyPress, dropFormapago.KeyPress, dropMetodoPago.KeyPress, dropInmueble.KeyPress, dropMoneda.KeyPress, dropSerie.KeyPress
+        If e.KeyChar = vbCr Then e.Handled = True
+    End Sub
     Private Sub dropInmueble_KeyDown(sender As Object, e As KeyEventArgs) Handles dropInmueble.KeyDown
         If e.KeyCode = Keys.Enter Then
             dropMoneda.Focus()
@@ -201,38 +208,36 @@ Public Class FormFacturacion
         End If
     End Sub
     ''' <summary>
-    ''' Enter moves the grid one row down after this event. Setting the next column and queueing an
-    ''' Up keystroke keeps the cursor on the same row, so Enter walks Codigo Fiscal, Unidad,
-    ''' Cantidad, Descripcion and Precio. After Precio no Up is sent, so the cursor lands on Codigo
-    ''' Fiscal of the next row.
+    ''' Enter moves the grid one row down after this event, so the next cell is picked once the grid
+    ''' is done with the key: Enter walks Codigo Fiscal, Unidad, Cantidad, Descripcion and Precio of
+    ''' the edited row, and after Precio lands on Codigo Fiscal of the next row. By then a typed new
+    ''' row is a row of its own.
     ''' </summary>
     Private Sub gridPagos_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles gridFacturas.CellEndEdit
+        BeginInvoke(New Action(Of DataGridViewCellEventArgs)(AddressOf SiguienteCelda), e)
+    End Sub
+    Private Sub SiguienteCelda(e As DataGridViewCellEventArgs)
         Try
             If gridFacturas.Rows.Count > 0 Then
-                With gridFacturas.CurrentRow
+                With gridFacturas.Rows(e.RowIndex)
                     If Not .IsNewRow Then
                         If e.ColumnIndex = 1 Then
-                            gridFacturas.CurrentCell = gridFacturas(2, gridFacturas.CurrentRow.Index)
-                            SendKeys.Send("{up}")
+                            gridFacturas.CurrentCell = gridFacturas(2, e.RowIndex)
                         End If
                         If e.ColumnIndex = 2 Then
                             ' Fills ClaveUnidad from the typed unit. This is skipped while the
                             ' unit cell is empty.
                             If .Cells("ClUnidad").Value <> String.Empty Then .Cells("ClClaveUnidad").Value = objArrendamiento.GetClaveUnidad(.Cells("ClUnidad").Value)
-                            gridFacturas.CurrentCell = gridFacturas(3, gridFacturas.CurrentRow.Index)
-                            SendKeys.Send("{up}")
+                            gridFacturas.CurrentCell = gridFacturas(3, e.RowIndex)
                         End If
                         If e.ColumnIndex = 3 Then
-                            gridFacturas.CurrentCell = gridFacturas(4, gridFacturas.CurrentRow.Index)
-                            SendKeys.Send("{up}")
-
+                            gridFacturas.CurrentCell = gridFacturas(4, e.RowIndex)
                         End If
                         If e.ColumnIndex = 4 Then
-                            gridFacturas.CurrentCell = gridFacturas(5, gridFacturas.CurrentRow.Index)
-                            SendKeys.Send("{up}")
+                            gridFacturas.CurrentCell = gridFacturas(5, e.RowIndex)
                         End If
                         If e.ColumnIndex = 5 Then
-                            gridFacturas.CurrentCell = gridFacturas(1, gridFacturas.CurrentRow.Index)
+                            gridFacturas.CurrentCell = gridFacturas(1, e.RowIndex + 1)
                         End If
                     End If
                 End With
@@ -312,12 +317,16 @@ Public Class FormFacturacion
         If e.KeyCode = Keys.Enter Then
             If gridFacturas.AllowUserToAddRows Then
                 gridFacturas.Focus()
-                gridFacturas.CurrentCell = gridFacturas(1, gridFacturas.CurrentRow.Index)
+                ' Windows' grid takes its first row on focus; Mono's has no current row until a cell is picked.
+                gridFacturas.CurrentCell = gridFacturas(1, If(gridFacturas.CurrentRow?.Index, 0))
             End If
         End If
     End Sub
 
     Private Sub BtnGuardar_Click(sender As Object, e As EventArgs) Handles BtnGuardar.Click
+        ' Leaving the current cell commits the row being typed; Mono's grid otherwise loses it and
+        ' gives no new row back after the save.
+        gridFacturas.CurrentCell = Nothing
         ' Dropping the placeholder row first keeps it out of the cleanup loop and the row count
         ' below. Every exit that does not reach NuevoDocumento sets this back to True.
         gridFacturas.AllowUserToAddRows = False
@@ -628,8 +637,8 @@ Public Class FormFacturacion
     ''' 160, SUBTOTAL 1160, RetencionIsr 160, RetencionIva 106.67, Total 893.33.
     ''' </summary>
     Public Sub Totales()
-        ' Hiding the new-row placeholder keeps it out of the sum. It is shown again at the end.
-        gridFacturas.AllowUserToAddRows = False
+        ' The new-row placeholder stays: its empty Importe adds nothing, and hiding it while the grid
+        ' moves into it breaks Mono's grid.
         Dim Renta As Decimal
         Dim IVA As Decimal
         Dim SUBTOTAL As Decimal
@@ -654,7 +663,6 @@ Public Class FormFacturacion
         Lbl_RETISR.Text = Format(RetencionIsr, "##,##0.0000")
         Lbl_RETIVA.Text = Format(RetencionIva, "##,##0.0000")
         Lbl_TOTAL.Text = Format(Total, "##,##0.0000")
-        gridFacturas.AllowUserToAddRows = True
     End Sub
     ''' <summary>
     ''' Only Cantidad (3) and Precio (5) trigger a recompute. Writing Importe raises this event
@@ -701,6 +709,8 @@ Public Class FormFacturacion
     Sub NuevoDocumento()
         gridFacturas.Rows.Clear()
         dateFecha.Value = DateTime.Now.Date
+        ' Mono moves a bound list that is cleared back to its first item, so these are cleared twice.
+        For Each drop In {dropClientes, dropUSOCFDI, dropFormapago, dropMetodoPago, dropInmueble, dropMoneda} : drop.SelectedIndex = -1 : Next
         dropClientes.SelectedIndex = -1
         dropCondicion.SelectedIndex = -1
         dropUSOCFDI.SelectedIndex = -1

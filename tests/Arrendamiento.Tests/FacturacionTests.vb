@@ -24,6 +24,7 @@ Public Class FacturacionTests
             g.BeginEdit(True)
             g.EditingControl.Text = valores(c - 1)
             g.EndEdit()
+            Application.DoEvents()
         Next
     End Sub
 
@@ -105,6 +106,32 @@ Public Class FacturacionTests
         Assert.True(File.Exists(Modales.Valor("select ArchivoPDF from TbaFacturasSAT where Serie = 'A' and Folio = @p", n)))
         Assert.True(File.GetLastWriteTime("c:\Punto de Venta\SelloBD.jpg") >= inicio)
         Assert.Equal(enviados + 1, Correos("Folio factura: " & n))
+    End Sub
+
+    <Fact>
+    Public Sub LaFacturaSeCapturaConElTecladoYElFormularioQuedaEnBlanco()
+        Dim f = Abrir("Luis Lopez")
+        Dim n = Folio()
+        f.dropClientes.Focus()
+        ' Enter walks Cliente, Fecha, Condicion, Uso CFDI, Forma and Metodo de pago, Inmueble, Moneda and
+        ' Tipo de cambio, then each row's Codigo fiscal, Unidad, Cantidad, Descripcion and Precio.
+        Modales.Teclear("{DOWN}{DOWN}", "{ENTER}", "{ENTER}", "{DOWN}", "{ENTER}", "{DOWN}{DOWN}", "{ENTER}", "{DOWN}", "{ENTER}",
+                        "{DOWN}", "{ENTER}", "{DOWN}", "{ENTER}", "{DOWN}", "{ENTER}", "1", "{ENTER}",
+                        "80131500", "{ENTER}", "MES", "{ENTER}", "1", "{ENTER}", "Renta de enero", "{ENTER}", "10000", "{ENTER}",
+                        "80131502", "{ENTER}", "ACTIVIDAD", "{ENTER}", "2", "{ENTER}", "Mantenimiento", "{ENTER}", "500", "{ENTER}")
+        Using New Dialogos With {.Respuesta = DialogResult.Cancel}
+            f.BtnGuardar.PerformClick()
+        End Using
+
+        Assert.Equal(n + 1, Folio())
+        Assert.Equal(1, CInt(Modales.Valor("select count(*) from TbaFacturacionServiciosDetallada where Folio = @p and IdCliente = 1 and c_UsoCFDI = 'G03' and IdInmueble is not null", "A " & n)))
+        Const detalle = "select count(*) from TbaFacturacionServiciosDetalladaDetalle d inner join TbaFacturacionServiciosDetallada f on f.IdFacturacionServicioDetallada = d.IdFacturacionServicioDetallada where f.Folio = @p"
+        Assert.Equal(2, CInt(Modales.Valor(detalle, "A " & n)))
+        Assert.Equal(1, CInt(Modales.Valor(detalle & " and d.ClaveProdServ = '80131500' and d.Unidad = 'MON' and d.Cantidad = 1 and d.Concepto = 'Renta de enero' and d.Importe = 10000", "A " & n)))
+        Assert.Equal(1, CInt(Modales.Valor(detalle & " and d.ClaveProdServ = '80131502' and d.Unidad = 'ACT' and d.Cantidad = 2 and d.Concepto = 'Mantenimiento' and d.Importe = 1000", "A " & n)))
+        Assert.All({f.dropClientes, f.dropCondicion, f.dropUSOCFDI, f.dropFormapago, f.dropMetodoPago, f.dropInmueble, f.dropMoneda},
+                   Sub(c) Assert.Equal((-1, ""), (c.SelectedIndex, c.Text)))
+        Assert.True(f.gridFacturas.Rows(0).IsNewRow)
     End Sub
 
     <Fact>

@@ -73,4 +73,25 @@ Public Module Modales
     Public Sub Tecla(c As Control, k As Keys)
         Evento(c, "KeyDown", New KeyEventArgs(k))
     End Sub
+
+    ''' <summary>
+    ''' Types each step's keys (SendKeys syntax) into the focused control, one step a tick, through the
+    ''' program's own message loop as a person's keys go.
+    ''' </summary>
+    Public Sub Teclear(ParamArray pasos As String())
+        Dim bucle As New ApplicationContext, i = 0
+        Using reloj As New Timer With {.Interval = 50}
+            AddHandler reloj.Tick, Sub()
+                                       If i = pasos.Length Then
+                                           reloj.Stop()
+                                           bucle.ExitThread()
+                                       Else
+                                           SendKeys.Send(pasos(i))
+                                           i += 1
+                                       End If
+                                   End Sub
+            reloj.Start()
+            Application.Run(bucle)
+        End Using
+    End Sub
 End Module
