@@ -445,6 +445,9 @@ Partial Public Class Arrendamiento
                 gridCatalogo.Rows.Add(reader("IdFacturaSAT"), reader("Serie"), reader("folio"), reader("Fecha"), reader("Cliente"), reader("Total"), reader("Estado"), reader("IdCliente"))
             End While
         End Using
+        ' Mono's grid (EditOnEnter) opens the Id cell's edit box before the values are added; its
+        ' empty text would be refused as an Int32 and keep every click on the first row.
+        gridCatalogo.RefreshEdit()
 
     End Sub
 

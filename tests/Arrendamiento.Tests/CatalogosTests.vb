@@ -110,8 +110,6 @@ Public Class CatalogosTests
     <Fact>
     Public Sub FacturaSinTimbrarSeTimbraAlReimprimir()
         Entrar("Juan Lopez")
-        Principal().CatálogoDeFacturasToolStripMenuItem.PerformClick()
-        Dim catalogo = Pantalla(Of FormCatalogoFacturas)()
         ' Sealed over a wrong original chain, the invoice is refused; the user declines the retry.
         Dim xslt = "C:\XML\xslt40\cadenaoriginal_4_0.xslt", original = File.ReadAllText(xslt)
         File.WriteAllText(xslt, "<xsl:stylesheet version=""1.0"" xmlns:xsl=""http://www.w3.org/1999/XSL/Transform""><xsl:output method=""text""/><xsl:template match=""/"">||</xsl:template></xsl:stylesheet>")
@@ -125,14 +123,21 @@ Public Class CatalogosTests
         End Try
         Dim folio = Modales.Valor("select max(Folio) from TbaFacturasSAT")
         Assert.Equal(0, Modales.Valor("select count(*) from TbaFacturasSATCFDI where Folio = @p", folio))
+        ' A newer invoice, stamped on a fresh session, takes the catalog's first row; the unstamped one is the second.
+        Entrar("Juan Lopez")
+        Using New Dialogos With {.Respuesta = DialogResult.Cancel}
+            Facturar()
+        End Using
 
+        ' The catalog opens from its menu and F5 refills it; the second row is clicked, then double-clicked.
         Principal().CatálogoDeFacturasToolStripMenuItem.PerformClick()
+        Dim catalogo = Pantalla(Of FormCatalogoFacturas)()
         Modales.Tecla(catalogo.gridCatalogo, Keys.F5)
-        Dim fila = catalogo.gridCatalogo.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("clFolio").Value = folio)
-        catalogo.gridCatalogo.CurrentCell = fila.Cells("clFolio")
-        fila.Selected = True
+        Dim celda = catalogo.gridCatalogo.GetCellDisplayRectangle(2, 1, False), punto = New Point(celda.X + 5, celda.Y + 5)
+        Modales.Clic(catalogo.gridCatalogo, punto)
+        Assert.Equal(folio, catalogo.gridCatalogo.CurrentRow.Cells("clFolio").Value)
         Using d As New Dialogos
-            Modales.Evento(catalogo.gridCatalogo, "CellDoubleClick", New DataGridViewCellEventArgs(2, fila.Index))
+            Modales.Clic(catalogo.gridCatalogo, punto, True)
             Assert.Equal({"FormTimbra", "FormReportes"}, d.Formas)
         End Using
         Dim uuid = Modales.Valor("select UUID from TbaFacturasSATCFDI where Folio = @p", folio)

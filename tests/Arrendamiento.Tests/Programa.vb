@@ -94,4 +94,19 @@ Public Module Modales
             Application.Run(bucle)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Clicks the control at punto, twice when doble, as a person's mouse does: the pointer moves there
+    ''' (Mono's grid reads it on a double click) and the button messages go through Mono's message queue and loop.
+    ''' </summary>
+    Public Sub Clic(c As Control, punto As Point, Optional doble As Boolean = False)
+        Dim winforms = GetType(Control).Assembly, msg = winforms.GetType("System.Windows.Forms.Msg")
+        Dim postMessage = winforms.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        Cursor.Position = c.PointToScreen(punto)
+        ' WM_LBUTTONDOWN, WM_LBUTTONUP, and for the second click WM_LBUTTONDBLCLK, WM_LBUTTONUP.
+        For Each m In If(doble, {&H201, &H202, &H203, &H202}, {&H201, &H202})
+            postMessage.Invoke(Nothing, {c.Handle, [Enum].ToObject(msg, m), New IntPtr(If(m = &H202, 0, 1)), New IntPtr(punto.Y << 16 Or punto.X)})
+        Next
+        Application.DoEvents()
+    End Sub
 End Module
