@@ -504,6 +504,7 @@ Partial Public Class Arrendamiento
 					comando.Parameters.AddWithValue("@Serie", facturaSAT.serie_factura)
 					comando.Parameters.AddWithValue("@Folio", facturaSAT.folio_factura)
 					comando.Parameters.AddWithValue("@TotalImpuestosRetenidos", DataReader("Importe3") + DataReader("Importe4"))
+					comando.ExecuteNonQuery()
 				End Using
 
 			End If
@@ -1300,11 +1301,11 @@ Partial Public Class Arrendamiento
 
 		Catch ex As Exception
 			' Rollback undoes every row and the folio increment, but the XML file written at 982
-			' and 1032 stays on disk. The exception is not rethrown, so the caller gets facturaSAT
-			' with whatever fields were set before the failure.
-			transaccion.Rollback()
+			' and 1032 stays on disk. The exception goes on to the caller once the connection is
+			' closed.
+			If transaccion IsNot Nothing Then transaccion.Rollback()
+			conexion = SQLConexion.CerrarConexion
+			Throw
 		End Try
-		conexion = SQLConexion.CerrarConexion
-		Return facturaSAT
 	End Function
 End Class

@@ -47,7 +47,7 @@ Partial Public Class Arrendamiento
             ' characters are exactly the length of the cartaporte30 declaration: 19 for the name
             ' and equals sign, 2 for the quotes and 34 for the URI. The space before it stays in
             ' place. If the declaration is absent, InStrRev returns 0 and Remove(-1) throws. The
-            ' Catch then leaves the function returning Nothing, and no file is written.
+            ' Catch then passes the exception on, and no file is written.
             xml = xml.Remove(NamespaceBegin - 1, 55)
 
             LlrNamespace = "xmlns:pago20=""http://www.sat.gob.mx/Pagos20"""
@@ -69,6 +69,7 @@ Partial Public Class Arrendamiento
             Return xml
         Catch ex As Exception
             Dim activity As String = ex.Message.ToString
+            Throw
         End Try
 
 
@@ -78,6 +79,7 @@ Partial Public Class Arrendamiento
     Function leeLlavePrivada(ByVal pathLlave As String) As Object
         Dim keyReader As StreamReader = My.Computer.FileSystem.OpenTextFileReader(pathLlave)
         Dim contenido As String = keyReader.ReadToEnd
+        keyReader.Close()
 
         Return contenido
     End Function
@@ -85,7 +87,8 @@ Partial Public Class Arrendamiento
     ''' <summary>
     ''' The return value is empty on success. On a service error it is "codigoError error", and on
     ''' an exception it is the exception message. On success, archivo_CFD is overwritten with the
-    ''' stamped XML and moved to archivo_timbrar. On error it is moved unchanged to archivo_errores.
+    ''' stamped XML and moved to archivo_timbrar, or the stamped XML is written there when archivo_CFD
+    ''' is absent. On error it is moved unchanged to archivo_errores.
     ''' </summary>
     Function TimbrarXML_WS(ByVal facturaSAT As FacturaSAT) As Object
 
@@ -98,28 +101,12 @@ Partial Public Class Arrendamiento
 
             Dim accesos = New TimbradorWS.accesos
 
-            ' Credentials are picked by the upper-cased RECEPTOR name. Any name not listed here
-            ' falls through to the pruebasWS account.
-            Select Case RECEPTOR.ToUpper
-                Case "MARIA LOPEZ"
-                    accesos.usuario = "USUARIO_1"
-                    accesos.password = "PASSWORD_1"
-                Case "JUAN LOPEZ"
-                    accesos.usuario = "USUARIO_2"
-                    accesos.password = "PASSWORD_2"
-                Case "LUIS LOPEZ"
-                    accesos.usuario = "USUARIO_3"
-                    accesos.password = "PASSWORD_3"
-                Case "OBRAS DEL VALLE"
-                    accesos.usuario = "USUARIO_4"
-                    accesos.password = "PASSWORD_4"
-                Case "BIENES RAICES MIRADOR"
-                    accesos.usuario = "USUARIO_5"
-                    accesos.password = "PASSWORD_5"
-                Case Else
-                    accesos.password = "pruebasWS"
-                    accesos.usuario = "pruebasWS"
-            End Select
+            ' The account (usuario;password) is picked by the upper-cased RECEPTOR name from
+            ' app.config's appSettings. Any name not listed there takes the PAC entry's account.
+            Dim cuentas = System.Configuration.ConfigurationManager.AppSettings
+            Dim cuenta = Split(If(cuentas("PAC." & RECEPTOR.ToUpper), cuentas("PAC")), ";", 2)
+            accesos.usuario = cuenta(0)
+            accesos.password = cuenta(1)
 
             CFDI_Timbrar.comprobante = facturaSAT.cadena_xml
             CFDI_Timbrar.accesos = accesos
@@ -134,30 +121,29 @@ Partial Public Class Arrendamiento
             ' error string counts as success.
             If timbrar.acuseCFDI.error <> Nothing Then
 
-                ' If archivo_CFD does not exist, nothing is logged and result stays empty, so the
-                ' caller gets the same value as on success.
+                ' The file is moved only if it is at archivo_CFD; the error is logged and returned
+                ' either way.
                 If (System.IO.File.Exists(facturaSAT.archivo_CFD) = True) Then
                     ' File.Move throws if archivo_errores already exists. The Catch then logs that
                     ' exception message instead of the service error.
                     System.IO.File.Move(facturaSAT.archivo_CFD, facturaSAT.archivo_errores)
-
-                    Dim pathString As String = "C:\XML\Reportes\"
-                    If Not System.IO.Directory.Exists(pathString) Then
-                        System.IO.Directory.CreateDirectory(pathString)
-                    End If
-                    ' There is one log file per day. Entries are written without a line break, so
-                    ' consecutive entries run together.
-                    pathString = "C:\XML\Reportes\" & "Logs_" & (Date.Now.Date.ToString("dd_MM_yyyy")) & ".txt"
-
-                    Dim escribir As StreamWriter = File.AppendText(pathString)
-
-                    escribir.Write(timbrar.acuseCFDI.error)
-                    escribir.Flush()
-                    escribir.Close()
-
-                    result = timbrar.acuseCFDI.codigoError.ToString & " " & timbrar.acuseCFDI.error.ToString
-
                 End If
+
+                Dim pathString As String = "C:\XML\Reportes\"
+                If Not System.IO.Directory.Exists(pathString) Then
+                    System.IO.Directory.CreateDirectory(pathString)
+                End If
+                ' There is one log file per day. Entries are written without a line break, so
+                ' consecutive entries run together.
+                pathString = "C:\XML\Reportes\" & "Logs_" & (Date.Now.Date.ToString("dd_MM_yyyy")) & ".txt"
+
+                Dim escribir As StreamWriter = File.AppendText(pathString)
+
+                escribir.Write(timbrar.acuseCFDI.error)
+                escribir.Flush()
+                escribir.Close()
+
+                result = timbrar.acuseCFDI.codigoError.ToString & " " & timbrar.acuseCFDI.error.ToString
 
             Else
 
@@ -168,7 +154,8 @@ Partial Public Class Arrendamiento
                     ' archivo_timbrar holds the version LeeXML33 and LeeXML40 read.
                     System.IO.File.WriteAllText(facturaSAT.archivo_CFD, timbrar.acuseCFDI.xmlTimbrado)
                     System.IO.File.Move(facturaSAT.archivo_CFD, facturaSAT.archivo_timbrar)
-
+                Else
+                    System.IO.File.WriteAllText(facturaSAT.archivo_timbrar, timbrar.acuseCFDI.xmlTimbrado)
                 End If
             End If
 

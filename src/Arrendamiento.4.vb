@@ -150,7 +150,7 @@ Partial Public Class Arrendamiento
                         End If
                     Else
                         If File.Exists(facturaSAT.archivo_CFD) Then
-                            File.Copy(facturaSAT.archivo_CFD, facturaSAT.archivo_errores)
+                            File.Copy(facturaSAT.archivo_CFD, facturaSAT.archivo_errores, True)
                         End If
                     End If
                     ' The invoice is rebuilt only when the errors file exists, either left by an
@@ -221,11 +221,11 @@ ImprimePDF:
                     facturaSAT = LeeXML40(facturaSAT)
 
                     Dim qrEncoder As QrEncoder = New QrEncoder(ErrorCorrectionLevel.H)
-                    ' The query string is percent-encoded (%3F, %26, %3D). The total is padded to
+                    ' The code holds the verification link with its query string. The total is padded to
                     ' 10 integer and 6 decimal digits, so 1234.5 becomes 0000001234.500000. fe
                     ' takes the last 8 characters of SelloCFD, and a seal shorter than 8
                     ' characters throws here.
-                    Dim qrCode As QrCode = qrEncoder.Encode("https://verificacfdi.facturaelectronica.sat.gob.mx/default.aspx%3F%26re%3D" & facturaSAT.emisorRFC & "%26rr%3D" & facturaSAT.receptorRFC & "%26tt%3D" & Format(facturaSAT.total_factura, "0000000000.000000") & "%26id%3D" & facturaSAT.folio_fiscal & "%26fe%3D" & facturaSAT.SelloCFD.Substring(facturaSAT.SelloCFD.Length - 8, 8))
+                    Dim qrCode As QrCode = qrEncoder.Encode("https://verificacfdi.facturaelectronica.sat.gob.mx/default.aspx?re=" & facturaSAT.emisorRFC & "&rr=" & facturaSAT.receptorRFC & "&tt=" & Format(facturaSAT.total_factura, "0000000000.000000") & "&id=" & facturaSAT.folio_fiscal & "&fe=" & facturaSAT.SelloCFD.Substring(facturaSAT.SelloCFD.Length - 8, 8))
                     Dim renderer As GraphicsRenderer = New GraphicsRenderer(New FixedModuleSize(2, QuietZoneModules.Two), Brushes.Black, Brushes.White)
 
                     ' FileMode.Create overwrites the previous image, so every reprint replaces the

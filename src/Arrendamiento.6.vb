@@ -14,6 +14,7 @@ Partial Public Class Arrendamiento
 				gridCatalogo.Rows.Add(reader("IdCliente"), reader("Codigo"), reader("RFC"), reader("Cliente"), reader("Direccion"), reader("Ciudad"), reader("CP"))
 			End While
 		End Using
+		conexion = SQLConexion.CerrarConexion()
 	End Sub
 #Region "ComboBox"
 
@@ -194,7 +195,8 @@ Partial Public Class Arrendamiento
 			conexion = SQLConexion.CerrarConexion()
 			good = True
 		Catch ex As Exception
-			transaccion.Rollback()
+			If transaccion IsNot Nothing Then transaccion.Rollback()
+			conexion = SQLConexion.CerrarConexion()
 			good = False
 		End Try
 		Return good
@@ -260,7 +262,7 @@ Partial Public Class Arrendamiento
 			transaccion.Commit()
 			good = True
 		Catch ex As Exception
-			transaccion.Rollback()
+			If transaccion IsNot Nothing Then transaccion.Rollback()
 			good = False
 		End Try
 		conexion = SQLConexion.CerrarConexion()

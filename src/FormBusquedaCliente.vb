@@ -33,10 +33,9 @@ Public Class FormBusquedaCliente
     Private Sub gridClientes_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridClientes.CellDoubleClick
         ' An index of -1 means a header was double-clicked, which holds no customer.
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
-            ' Assumes the selected cells arrive in column order: 0 is the hidden clIdCliente, 2 is
-            ' clCliente.
-            cliente = gridClientes.SelectedCells(2).Value
-            idCliente = gridClientes.SelectedCells(0).Value
+            ' The values are read from the double-clicked row by column name; clIdCliente is hidden.
+            cliente = gridClientes.Rows(e.RowIndex).Cells("clCliente").Value
+            idCliente = gridClientes.Rows(e.RowIndex).Cells("clIdCliente").Value
             bandera = True
             Me.DialogResult = DialogResult.OK
             Me.Close()
@@ -46,8 +45,8 @@ Public Class FormBusquedaCliente
     Private Sub gridClientes_KeyDown(sender As Object, e As KeyEventArgs) Handles gridClientes.KeyDown
         If e.KeyCode = Keys.Enter Then
             If gridClientes.SelectedRows.Count > 0 Then
-                cliente = gridClientes.SelectedCells(2).Value
-                idCliente = gridClientes.SelectedCells(0).Value
+                cliente = gridClientes.SelectedRows(0).Cells("clCliente").Value
+                idCliente = gridClientes.SelectedRows(0).Cells("clIdCliente").Value
                 bandera = True
                 Me.DialogResult = DialogResult.OK
                 Me.Close()

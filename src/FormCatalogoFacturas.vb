@@ -9,7 +9,8 @@ Public Class FormCatalogoFacturas
     End Sub
 
     Private Sub gridCatalogo_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles gridCatalogo.CellDoubleClick
-        If gridCatalogo.SelectedRows.Count > 0 Then
+        ' A header's row index is -1: it holds no invoice.
+        If e.RowIndex >= 0 AndAlso gridCatalogo.SelectedRows.Count > 0 Then
 
             ' Reprints CurrentRow, not the row in e.RowIndex.
             Dim fila As DataGridViewRow = gridCatalogo.CurrentRow

@@ -384,8 +384,8 @@ Public Class FormClientes
         ' ValidaCliente fills clienteActual as a side effect, so it must run before NuevoCliente
         ' or EditarCliente reads it.
         If ValidaCliente() Then
-            ' nuevo and editar are set only by the Nuevo and Editar buttons. If neither is True, a
-            ' valid save does nothing and shows no message.
+            ' nuevo and editar are set by the Nuevo and Editar buttons, and a successful add clears
+            ' nuevo. If neither is True, a valid save does nothing and shows no message.
             If nuevo Then
                 If datosArrendamiento.NuevoCliente(clienteActual) Then
                     Using msg As New FormMsgBox()
@@ -400,6 +400,8 @@ Public Class FormClientes
                     datosArrendamiento.GetCliente(clienteActual)
                     HabilitaCampos(False)
                     datosArrendamiento.catalogoClientes(gridCatalogo)
+                    ' Saved once: another click adds nothing.
+                    nuevo = False
                 Else
                     Using msg As New FormMsgBox()
                         msg.mensaje = "Ha ocurrido un error"
@@ -451,9 +453,8 @@ Public Class FormClientes
                 If dialog = Windows.Forms.DialogResult.OK Then
                     If gridCatalogo.Rows.Count > 0 Then
                         For Each row As DataGridViewRow In gridCatalogo.Rows
-                            ' Takes the first row whose Id text contains the searched id and stops
-                            ' there.
-                            If row.Cells("clIdCliente").Value.ToString().Contains(Busqueda.idCliente) Then
+                            ' Takes the row whose Id is the searched id and stops there.
+                            If row.Cells("clIdCliente").Value.ToString() = Busqueda.idCliente.ToString() Then
                                 gridCatalogo.ClearSelection()
                                 ' Scrolls the matched row to the top of the visible area before
                                 ' selecting it.

@@ -48,13 +48,13 @@ Public Class FormFacturacion
         Using myBrush As New SolidBrush(myLinearGradientBrush)
             Using myPen As New Pen(myBrush)
 
-                pFacturacion.CreateGraphics.DrawRectangle(myPen, dropClientes.Left - 1, dropClientes.Top - 1, dropClientes.Width + 1, dropClientes.Height + 1)
-                pFacturacion.CreateGraphics.DrawRectangle(myPen, dropUSOCFDI.Left - 1, dropUSOCFDI.Top - 1, dropUSOCFDI.Width + 1, dropUSOCFDI.Height + 1)
-                pFacturacion.CreateGraphics.DrawRectangle(myPen, dropFormapago.Left - 1, dropFormapago.Top - 1, dropFormapago.Width + 1, dropFormapago.Height + 1)
-                pFacturacion.CreateGraphics.DrawRectangle(myPen, dropMetodoPago.Left - 1, dropMetodoPago.Top - 1, dropMetodoPago.Width + 1, dropMetodoPago.Height + 1)
-                pFacturacion.CreateGraphics.DrawRectangle(myPen, dropInmueble.Left - 1, dropInmueble.Top - 1, dropInmueble.Width + 1, dropInmueble.Height + 1)
-                pFacturacion.CreateGraphics.DrawRectangle(myPen, dropMoneda.Left - 1, dropMoneda.Top - 1, dropMoneda.Width + 1, dropMoneda.Height + 1)
-                pFacturacion.CreateGraphics.DrawRectangle(myPen, dropCondicion.Left - 1, dropCondicion.Top - 1, dropCondicion.Width + 1, dropCondicion.Height + 1)
+                e.Graphics.DrawRectangle(myPen, dropClientes.Left - 1, dropClientes.Top - 1, dropClientes.Width + 1, dropClientes.Height + 1)
+                e.Graphics.DrawRectangle(myPen, dropUSOCFDI.Left - 1, dropUSOCFDI.Top - 1, dropUSOCFDI.Width + 1, dropUSOCFDI.Height + 1)
+                e.Graphics.DrawRectangle(myPen, dropFormapago.Left - 1, dropFormapago.Top - 1, dropFormapago.Width + 1, dropFormapago.Height + 1)
+                e.Graphics.DrawRectangle(myPen, dropMetodoPago.Left - 1, dropMetodoPago.Top - 1, dropMetodoPago.Width + 1, dropMetodoPago.Height + 1)
+                e.Graphics.DrawRectangle(myPen, dropInmueble.Left - 1, dropInmueble.Top - 1, dropInmueble.Width + 1, dropInmueble.Height + 1)
+                e.Graphics.DrawRectangle(myPen, dropMoneda.Left - 1, dropMoneda.Top - 1, dropMoneda.Width + 1, dropMoneda.Height + 1)
+                e.Graphics.DrawRectangle(myPen, dropCondicion.Left - 1, dropCondicion.Top - 1, dropCondicion.Width + 1, dropCondicion.Height + 1)
             End Using
         End Using
     End Sub
@@ -253,6 +253,7 @@ Public Class FormFacturacion
         Dim allowEditTextBox As TextBox = CType(e.Control, TextBox)
         RemoveHandler allowEditTextBox.KeyPress, New KeyPressEventHandler(AddressOf Cantidad_KeyPress)
         allowEditTextBox.AutoCompleteCustomSource = Nothing
+        allowEditTextBox.CharacterCasing = CharacterCasing.Normal
         ' Column 2 is Unidad, with suggestions taken from AutoCompleteCollectionUnidad.
         If gridFacturas.CurrentCell.ColumnIndex = 2 Then
             allowEditTextBox.CharacterCasing = CharacterCasing.Upper
@@ -348,7 +349,7 @@ Public Class FormFacturacion
                 objFacturaSAT = New FacturaSAT()
                 objFactura = New Factura()
                 objFactura.IdCliente = dropClientes.SelectedValue
-                objFactura.cliente = dropClientes.SelectedText
+                objFactura.cliente = dropClientes.Text
                 objFactura.Fecha = dateFecha.Value.Date
                 ' These take the displayed text, which Totales formats with thousands separators
                 ' and four decimals, for example "1,160.0000".
@@ -382,11 +383,9 @@ Public Class FormFacturacion
                     objFacturaSAT.fecha_factura = DateTime.Now
                     objFacturaSAT.fechaHora = DateTime.Now.ToString("yyyy-MM-ddTHH:mm:ss")
                 Else
-                    ' For another day, the picked date is joined with the current clock text. The
-                    ' {1:HH:mm:ss} spec has no effect on a string argument, so the hh:mm text goes
-                    ' in unchanged and the seconds become zero.
-                    objFacturaSAT.fecha_factura = Convert.ToDateTime(String.Format("{0:yyyy-MM-dd} {1:HH:mm:ss}", dateFecha.Value, DateTime.Now.ToString("hh:mm")))
-                    objFacturaSAT.fechaHora = Convert.ToDateTime(String.Format("{0:yyyy-MM-dd} {1:HH:mm:ss}", dateFecha.Value, DateTime.Now.ToString("hh:mm"))).ToString("yyyy-MM-ddTHH:mm:ss")
+                    ' For another day, the picked date is joined with the current time of day.
+                    objFacturaSAT.fecha_factura = Convert.ToDateTime(String.Format("{0:yyyy-MM-dd} {1:HH:mm:ss}", dateFecha.Value, DateTime.Now))
+                    objFacturaSAT.fechaHora = Convert.ToDateTime(String.Format("{0:yyyy-MM-dd} {1:HH:mm:ss}", dateFecha.Value, DateTime.Now)).ToString("yyyy-MM-ddTHH:mm:ss")
                 End If
                 ' This value is sent on every invoice, with or without linked UUIDs.
                 objFacturaSAT.tipo_relacion = "04"
@@ -398,8 +397,20 @@ Public Class FormFacturacion
                     If row Is Nothing Then Continue For
                     objFacturaSAT.UUIDRelacionados.Add(row.Cells("cUUID").Value.ToString())
                 Next
-                ' Must run before NuevoDocumento, which empties gridFacturas.
-                objFacturaSAT = objArrendamiento.GeneraFactura(objFacturaSAT, objFactura, gridFacturas)
+                ' Must run before NuevoDocumento, which empties gridFacturas. If it fails, nothing is
+                ' stored and the form keeps the invoice.
+                Try
+                    objFacturaSAT = objArrendamiento.GeneraFactura(objFacturaSAT, objFactura, gridFacturas)
+                Catch ex As Exception
+                    Using FormMsgBox As New FormMsgBox
+                        FormMsgBox.mensaje = "Error:  " + ex.Message
+                        FormMsgBox.titulo = "Factura no generada"
+                        FormMsgBox.solicitud = False
+                        FormMsgBox.ShowDialog()
+                    End Using
+                    gridFacturas.AllowUserToAddRows = True
+                    Exit Sub
+                End Try
                 ' GeneraFactura above has already read gridFacturas and every combo, so it must
                 ' stay before this call. From here on the form is blank, even if stamping is later
                 ' abandoned.
@@ -420,8 +431,8 @@ Public Class FormFacturacion
                             ' The total is padded to 10 integer and 6 decimal digits, so 1160.5
                             ' becomes 0000001160.500000. Substring takes the last 8 characters of
                             ' SelloCFD and throws if it is shorter than 8.
-                            Dim qrCode As Gma.QrCodeNet.Encoding.QrCode = qrEncoder.Encode("https://verificacfdi.facturaelectronica.sat.gob.mx/default.aspx%3F%26re%3D" + objFacturaSAT.emisorRFC + "%26rr%3D" + objFacturaSAT.receptorRFC + "%26tt%3D" +
-                                                                                            Format(objFacturaSAT.total_factura, "0000000000.000000") + "%26id%3D" + objFacturaSAT.folio_fiscal + "%26fe%3D" +
+                            Dim qrCode As Gma.QrCodeNet.Encoding.QrCode = qrEncoder.Encode("https://verificacfdi.facturaelectronica.sat.gob.mx/default.aspx?re=" + objFacturaSAT.emisorRFC + "&rr=" + objFacturaSAT.receptorRFC + "&tt=" +
+                                                                                            Format(objFacturaSAT.total_factura, "0000000000.000000") + "&id=" + objFacturaSAT.folio_fiscal + "&fe=" +
                                             objFacturaSAT.SelloCFD.Substring(objFacturaSAT.SelloCFD.Length - 8, 8))
                             ' Each module is 2 pixels wide, with a quiet zone two modules wide
                             ' around the code.
@@ -634,7 +645,7 @@ Public Class FormFacturacion
     End Function
     ''' <summary>
     ''' Recomputes all six totals from the Importe of every row. For one row with Importe 1000: IVA
-    ''' 160, SUBTOTAL 1160, RetencionIsr 160, RetencionIva 106.67, Total 893.33.
+    ''' 160, SUBTOTAL 1160, RetencionIsr 100, RetencionIva 106.67, Total 953.33.
     ''' </summary>
     Public Sub Totales()
         ' The new-row placeholder stays: its empty Importe adds nothing, and hiding it while the grid
@@ -652,7 +663,7 @@ Public Class FormFacturacion
             IVA += Val(row.Cells("ClImporte").Value) * 0.16
             ' SUBTOTAL here is renta plus IVA, not renta alone.
             SUBTOTAL = Renta + IVA
-            RetencionIsr += Val(row.Cells("ClImporte").Value) * 0.16
+            RetencionIsr += Val(row.Cells("ClImporte").Value) * 0.1
             RetencionIva += Val(row.Cells("ClImporte").Value) * 0.16 * 2 / 3
             Total = Renta + IVA - RetencionIsr - RetencionIva
         Next
@@ -708,6 +719,7 @@ Public Class FormFacturacion
     ''' </summary>
     Sub NuevoDocumento()
         gridFacturas.Rows.Clear()
+        gridUUID.Rows.Clear()
         dateFecha.Value = DateTime.Now.Date
         ' Mono moves a bound list that is cleared back to its first item, so these are cleared twice.
         For Each drop In {dropClientes, dropUSOCFDI, dropFormapago, dropMetodoPago, dropInmueble, dropMoneda} : drop.SelectedIndex = -1 : Next

@@ -69,7 +69,8 @@ Public Class FormInmueble
     End Sub
 
     ''' <summary>
-    ''' The mode flags are not cleared after saving, so another click repeats the same add or edit.
+    ''' A successful add clears the new flag, so another click adds nothing. The edit flag stays set,
+    ''' so another click repeats the same edit.
     ''' </summary>
     Private Sub BtnGuardar_Click_1(sender As Object, e As EventArgs) Handles BtnGuardar.Click
 
@@ -84,6 +85,7 @@ Public Class FormInmueble
                             dialog.solicitud = False
                             dialog.ShowDialog()
                         End Using
+                        nuevo = False
                         ' Reloads the grid so the saved row appears, then locks the fields again.
                         datosArrendamiento.listaInmuebles(gridInmuebles)
                         gridInmuebles_SelectionChanged(gridInmuebles, EventArgs.Empty)

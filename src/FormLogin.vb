@@ -82,7 +82,7 @@ Public Class FormLogin
             ' Defining the pen with the brush
             Using p As New Pen(b)
                 ' Drawing the actual border
-                CreateGraphics.DrawRectangle(p,
+                e.Graphics.DrawRectangle(p,
                 dropEmpresa.Left - 1, dropEmpresa.Top - 1, dropEmpresa.Width + 1, dropEmpresa.Height + 1)
             End Using
         End Using

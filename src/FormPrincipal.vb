@@ -116,7 +116,9 @@ Public Class FormPrincipal
                 MiFormPrincipal.BringToFront()
             End If
         Catch ex As Exception
-
+            Using msg As New FormMsgBox With {.mensaje = ex.Message, .titulo = "Mensaje", .solicitud = False}
+                msg.ShowDialog()
+            End Using
         End Try
     End Sub
     Private Sub FormPrincipal_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -35,7 +35,7 @@ Public Class FormReporteFacturas
         color = Color.FromArgb(155, 155, 155)
         Using Brush As New SolidBrush(color)
             Using pen As Pen = New Pen(Brush)
-                Panel1.CreateGraphics.DrawRectangle(pen, dropCliente.Left - 1, dropCliente.Top - 1, dropCliente.Width + 1, dropCliente.Height + 1)
+                e.Graphics.DrawRectangle(pen, dropCliente.Left - 1, dropCliente.Top - 1, dropCliente.Width + 1, dropCliente.Height + 1)
             End Using
         End Using
     End Sub

@@ -20,7 +20,11 @@ Public Class CatalogosTests
         Using d As New Dialogos
             f.BtnGuardar.PerformClick()
             Assert.Equal({"Cliente agregado correctamente"}, d.Mensajes)
+            ' A second Guardar adds nothing more.
+            f.BtnGuardar.PerformClick()
+            Assert.Single(d.Mensajes)
         End Using
+        Assert.Equal(1, Modales.Valor("select count(*) from TbaCliente where Cliente = @p", nombre))
         Assert.Contains(f.gridCatalogo.Rows.Cast(Of DataGridViewRow)(), Function(r) r.Cells("clCliente").Value = nombre AndAlso r.Cells("clCodigoPostal").Value = "44600")
 
         ' Insert opens the search; the name typed, Enter, Down and Enter pick the client.
@@ -84,6 +88,8 @@ Public Class CatalogosTests
         Using d As New Dialogos
             f.BtnGuardar.PerformClick()
             Assert.Equal({"Inmueble agregado correctamente"}, d.Mensajes)
+            f.BtnGuardar.PerformClick()
+            Assert.Single(d.Mensajes)
         End Using
         Dim fila = f.gridInmuebles.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("clClave").Value = clave)
 
@@ -143,6 +149,8 @@ Public Class CatalogosTests
         Dim uuid = Modales.Valor("select UUID from TbaFacturasSATCFDI where Folio = @p", folio)
         Assert.Contains("UUID=""" & uuid & """", File.ReadAllText(Modales.Valor("select ArchivoTimbrar from TbaFacturasSAT where Folio = @p", folio)))
         Assert.True(File.Exists(Modales.Valor("select ArchivoPDF from TbaFacturasSAT where Folio = @p", folio)))
+        Assert.Contains("default.aspx?re=EKU9003173C9&rr=MASO451221PM4&tt=", Modales.Qr())
+        Assert.EndsWith("&id=" & uuid & "&fe=" & Right(Modales.Valor("select SelloCFD from TbaFacturasSATCFDI where Folio = @p", folio), 8), Modales.Qr())
     End Sub
 
     ''' <summary>Issues a one-line invoice to MARIA OLIVIA MARTINEZ SAGAZ through Facturación's Guardar.</summary>

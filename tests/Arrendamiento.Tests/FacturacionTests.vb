@@ -73,6 +73,7 @@ Public Class FacturacionTests
             Assert.Equal("MON", f.gridFacturas("clClaveUnidad", 0).Value)
             Assert.Equal(1000, CInt(f.gridFacturas("clImporte", 1).Value))
             Assert.Equal("11,000.0000", f.Lbl_RENTA.Text)
+            Assert.Equal("1,100.0000", f.Lbl_RETISR.Text)
 
             f.BtnGuardar.PerformClick()
             Assert.Equal({"Correo enviado correctamente"}, d.Mensajes)
@@ -81,6 +82,7 @@ Public Class FacturacionTests
 
         Assert.Equal(n + 1, Folio())
         Assert.Equal(0, f.gridFacturas.RowCount - 1)
+        Assert.Equal(0, f.gridUUID.RowCount)
         Dim xml = XDocument.Load(CStr(Modales.Valor("select ArchivoTimbrar from TbaFacturasSAT where Serie = 'A' and Folio = @p", n)))
         Dim raiz = xml.<cfdi:Comprobante>.Single()
         Assert.Equal({"1.000", "2.000", "1.000"}, raiz...<cfdi:Concepto>.Select(Function(c) c.@Cantidad))
@@ -100,6 +102,8 @@ Public Class FacturacionTests
         Assert.True(cer.GetRSAPublicKey().VerifyData(Text.Encoding.UTF8.GetBytes(cadena.ToString()), Convert.FromBase64String(raiz.@Sello), HashAlgorithmName.SHA256, RSASignaturePadding.Pkcs1))
 
         Assert.Equal(raiz...<tfd:TimbreFiscalDigital>.@UUID, Modales.Valor("select UUID from TbaFacturasSATCFDI where Serie = 'A' and Folio = @p", n))
+        Assert.Equal("https://verificacfdi.facturaelectronica.sat.gob.mx/default.aspx?re=EKU9003173C9&rr=" & raiz.<cfdi:Receptor>.@Rfc & "&tt=" & CDec(total).ToString("0000000000.000000") &
+                     "&id=" & raiz...<tfd:TimbreFiscalDigital>.@UUID & "&fe=" & Right(raiz...<tfd:TimbreFiscalDigital>.@SelloCFD, 8), Modales.Qr())
         Assert.Equal(3, CInt(Modales.Valor("select count(*) from TbaFacturacionServiciosDetalladaDetalle d inner join TbaFacturacionServiciosDetallada f on f.IdFacturacionServicioDetallada = d.IdFacturacionServicioDetallada where f.Folio = @p", "A " & n)))
         Assert.Equal(3, CInt(Modales.Valor("select count(*) from cfdiConceptos where Serie = 'A' and Folio = @p", n)))
         Assert.Equal(1, CInt(Modales.Valor("select count(*) from cfdiComprobante where Serie = 'A' and Folio = @p", n)))
@@ -170,7 +174,10 @@ Public Class FacturacionTests
                 f.BtnGuardar.PerformClick()
                 Assert.Equal(n, Folio())
                 Assert.Equal(antes, Modales.Valor(filas))
-                Assert.Equal({"FormTimbra", "FormMsgBox"}, d.Formas)
+                ' Nothing is stamped: the error is shown and the form keeps the invoice.
+                Assert.Equal({"FormMsgBox"}, d.Formas)
+                Assert.StartsWith("Error:  ", d.Mensajes.Single())
+                Assert.Equal(1, f.dropClientes.SelectedValue)
             End Using
         Finally
             Modales.Valor("update TbaParametrosCer set RutaCertificado = 'C:\XML\CSD\CSD_Prueba.cer'")

@@ -28,7 +28,8 @@ Public Class PantallasTests
         grid.Rows.Add("80131500", "E48", 1, Nothing, 100, 100)
         Dim factura As New Factura With {.IdCliente = 1, .Condicion = "CONTADO", .c_UsoCFDI = "G03", .c_FormaPago = "03", .c_metodoPago = "PUE", .c_Moneda = "MXN", .TipoC = 1}
 
-        Call New Arrendamiento().GeneraFactura(New FacturaSAT With {.tipo_factura = 1, .tipo_documento = 1}, factura, grid)
+        ' The failure reaches the caller.
+        Assert.Throws(Of SqlException)(Sub() Call New Arrendamiento().GeneraFactura(New FacturaSAT With {.tipo_factura = 1, .tipo_documento = 1}, factura, grid))
         Assert.NotEqual(0, factura.IdFacturacionServicioDetallada)
         Assert.Equal(antes, Modales.Valor(cuenta))
     End Sub

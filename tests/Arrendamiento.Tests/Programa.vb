@@ -65,6 +65,13 @@ Public Module Modales
         End Using
     End Function
 
+    ''' <summary>The text of the QR code the program last drew for an invoice's report.</summary>
+    Public Function Qr() As String
+        Using imagen As New Bitmap("c:\Punto de Venta\SelloBD.jpg")
+            Return New ZXing.BarcodeReader().Decode(imagen).Text
+        End Using
+    End Function
+
     ''' <summary>What the user does to the control: raises its event nombre ("KeyDown", "CellDoubleClick") with e.</summary>
     Public Sub Evento(c As Control, nombre As String, e As EventArgs)
         c.GetType().GetMethod("On" & nombre, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
