@@ -42,7 +42,7 @@ Partial Public Class Arrendamiento
 				comando.Transaction = transaccion
 
 				comando.Parameters.AddWithValue("@IdCliente", factura.IdCliente)
-				' Only the date part is kept here, at midnight; cfdiComprobante at 473 stores the
+				' Only the date part is kept here, at midnight; cfdiComprobante, below, stores the
 				' full time.
 				comando.Parameters.AddWithValue("@Fecha", DateTime.Now.Date)
 				comando.Parameters.AddWithValue("@SubTotal", factura.SubTotal)
@@ -104,7 +104,7 @@ Partial Public Class Arrendamiento
 			For Each fila As DataGridViewRow In gridFacturacion.Rows
 				' Each grid row overwrites the same factura fields, so after the loop they hold
 				' the last row's values. Rows with Cantidad 0 are stored here but removed from
-				' cfdiConceptos at 370.
+				' cfdiConceptos further on.
 				If fila IsNot Nothing Then
 					factura.Cantidad = CDec(fila.Cells("clCantidad").Value)
 					factura.Concepto = CStr(fila.Cells("clDescripcion").Value)
@@ -153,13 +153,13 @@ Partial Public Class Arrendamiento
 			Dim passLlave As String = String.Empty
 
 			' TbaParametrosCer must hold a row; with none, reading the column throws and the Catch
-			' rolls everything back. The noCertificado left after leerCER is what 475 stores in
+			' rolls everything back. The noCertificado left after leerCER is what the header insert stores in
 			' cfdiComprobante.
 			comando = New SqlCommand("select RutaCertificado, Rutakey, RutaLlavePrivada from TbaParametrosCer", conexion)
 			comando.Transaction = transaccion
-			Using Dataa = comando.ExecuteReader
-				Dataa.Read()
-				rutacertificado = Dataa("RutaCertificado")
+			Using DataReader = comando.ExecuteReader
+				DataReader.Read()
+				rutacertificado = DataReader("RutaCertificado")
 			End Using
 			Call SelloDigital.leerCER(rutacertificado, keyPem, rutaLlavePrivada, passLlave, noCertificado)
 
@@ -188,7 +188,7 @@ Partial Public Class Arrendamiento
 				End Using
 			Loop
 
-			' Bloqueado is 1 only inside this transaction. 1166 clears it before commit and a
+			' Bloqueado is 1 only inside this transaction. The last update clears it before commit and a
 			' rollback undoes it, so no committed state ever holds the value this method sets
 			' here.
 			comando = New SqlCommand("Update TbaParametrosSeries Set Bloqueado= 1", conexion)
@@ -197,9 +197,9 @@ Partial Public Class Arrendamiento
 
 			' A rate of exactly 1 means pesos. Any other rate is taken as USD and kept with four
 			' decimals, so 17.25 -> "17.2500".
-			If facturaSAT.facturaTC = 1 Then
+			If facturaSAT.facturaTC = TIPO_CAMBIO_DEFAULT Then
 				facturaSAT.moneda = "MXN"
-				facturaSAT.facturaTC = Format(1, "###0.0000")
+				facturaSAT.facturaTC = Format(TIPO_CAMBIO_DEFAULT, "###0.0000")
 			Else
 				facturaSAT.moneda = "USD"
 				facturaSAT.facturaTC = Format(facturaSAT.facturaTC, "###0.0000")
@@ -310,11 +310,7 @@ Partial Public Class Arrendamiento
 							descripcionConcepto.Base = Format(Math.Round(DataReader("Importe"), 2), "###0.00")
 							descripcionConcepto.Impuesto = "002"
 							descripcionConcepto.TipoFactor = "Tasa"
-							If DataReader("IvaImporte") > 0 Then
-								descripcionConcepto.TasaOCuota = Format(DataReader("Impuesto") / 100, "##0.000000")
-							Else
-								descripcionConcepto.TasaOCuota = Format(DataReader("Impuesto") / 100, "##0.000000")
-							End If
+							descripcionConcepto.TasaOCuota = Format(DataReader("Impuesto") / 100, "##0.000000")
 							descripcionConcepto.ImpuestoImporte = Format(DataReader("IvaImporte"), "##0.00")
 							tablaComprobante.Add(descripcionConcepto)
 						Loop
@@ -325,7 +321,7 @@ Partial Public Class Arrendamiento
 			facturaSAT.metod_pago = factura.c_metodoPago
 			facturaSAT.forma_pago = factura.c_FormaPago
 
-			' The XML is built from cfdiConceptos as read back at 727, not from tablaComprobante,
+			' The XML is built from cfdiConceptos as read back below, not from tablaComprobante,
 			' so any later correction has to be made in the table. Tipo 2 rows do not write the
 			' withholding columns.
 			For Each detalleComp As ConceptosXML In tablaComprobante
@@ -408,7 +404,7 @@ Partial Public Class Arrendamiento
 
 			' Importe is recomputed from the stored, already rounded Cantidad and ValorUnitario,
 			' replacing the grid amount: 3 * 1234.5678 = 3703.7034 -> 3703.70. This must run
-			' before 363, because VAT is taken from the new Importe.
+			' before the VAT update, because VAT is taken from the new Importe.
 			comando = New SqlCommand("Update cfdiConceptos Set Importe = Round(Cantidad * ValorUnitario,2) " &
 									 " Where Serie = @Serie and Folio = @Folio", conexion)
 			comando.Transaction = transaccion
@@ -418,7 +414,7 @@ Partial Public Class Arrendamiento
 
 			' VAT follows the new Importe: 3703.70 * 0.16 = 592.592 -> 592.59. Lines whose
 			' Importe1 is 0 stay 0. Importe3 and Importe4 are not recomputed and keep the amounts
-			' from 218 and 225.
+			' set in the withholding blocks above.
 			comando = New SqlCommand("Update cfdiConceptos Set Importe1 = Round(Importe * TasaOCuota1,2)" &
 									 " Where Serie =@Serie and Folio = @Folio and Importe1 > 0", conexion)
 			comando.Transaction = transaccion
@@ -447,7 +443,7 @@ Partial Public Class Arrendamiento
 			comando.Parameters.AddWithValue("@Folio", facturaSAT.folio_factura)
 			comando.ExecuteNonQuery()
 
-			' SUM over no rows is NULL. 877 reads it through isnull(...,0) and sets
+			' SUM over no rows is NULL. The Impuestos step reads it through isnull(...,0) and sets
 			' TotalImpuestosTrasladados only when it is above 0.
 			comando = New SqlCommand(" INSERT INTO cfdiTotalImpuestosTrasladados(Serie, Folio, TotalImpuestosTrasladados) values (@Serie, @Folio, (SELECT SUM(Importe1) FROM cfdiConceptos where Folio =  @Folio And SERIE = @Serie))", conexion)
 			comando.Transaction = transaccion
@@ -455,7 +451,7 @@ Partial Public Class Arrendamiento
 			comando.Parameters.AddWithValue("@Folio", facturaSAT.folio_factura)
 			comando.ExecuteNonQuery()
 
-			Dim DescuentoGlobal As Decimal
+			Dim totalNeto As Decimal
 			Dim subtotalNeto As Decimal
 			If facturaSAT.tipo_factura = 1 Then
 				' Only the first row returned is read. When every line carries the same Impuesto1,
@@ -467,7 +463,7 @@ Partial Public Class Arrendamiento
 				comando.Transaction = transaccion
 				comando.Parameters.AddWithValue("@Serie", facturaSAT.serie_factura)
 				comando.Parameters.AddWithValue("@Folio", facturaSAT.folio_factura)
-				' The inserts at 415 and 428 run while this reader is still open. SqlClient allows
+				' The inserts below run while this reader is still open. SqlClient allows
 				' that only when the connection string enables MultipleActiveResultSets.
 				Using DataReader = comando.ExecuteReader
 					DataReader.Read()
@@ -526,12 +522,11 @@ Partial Public Class Arrendamiento
 			Using DataReader = comando.ExecuteReader
 				If DataReader.HasRows Then
 					DataReader.Read()
-					' DescuentoGlobal receives the Total column and is written as
-					' cfdiComprobante.Total at 480. facturaSAT.subtotal is reloaded from
-					' cfdiComprobante at 1083.
+					' totalNeto is written as cfdiComprobante.Total. facturaSAT.subtotal is reloaded from
+					' cfdiComprobante further on.
 					subtotalNeto = DataReader("Subtotal")
 					facturaSAT.subtotal = 0
-					DescuentoGlobal = DataReader("Total")
+					totalNeto = DataReader("Total")
 				End If
 			End Using
 
@@ -547,7 +542,7 @@ Partial Public Class Arrendamiento
 			comando.Parameters.AddWithValue("@Version", facturaSAT.versionXML)
 			comando.Parameters.AddWithValue("@Serie", facturaSAT.serie_factura)
 			comando.Parameters.AddWithValue("@Folio", facturaSAT.folio_factura)
-			' The full time is stored here, and 617 writes it without a UTC offset.
+			' The full time is stored here, and the XML header takes it without a UTC offset.
 			comando.Parameters.AddWithValue("@FechaHora", Date.Now)
 			comando.Parameters.AddWithValue("@MetodoPago", IIf(facturaSAT.metod_pago Is Nothing, DBNull.Value, facturaSAT.metod_pago))
 			comando.Parameters.AddWithValue("@NoCertificado", noCertificado)
@@ -555,7 +550,7 @@ Partial Public Class Arrendamiento
 			comando.Parameters.AddWithValue("@Subtotal", Format(subtotalNeto, "###0.00"))
 			comando.Parameters.AddWithValue("@Moneda", facturaSAT.moneda)
 			comando.Parameters.AddWithValue("@TipoC", facturaSAT.facturaTC)
-			comando.Parameters.AddWithValue("@Total", Format(DescuentoGlobal, "###0.00"))
+			comando.Parameters.AddWithValue("@Total", Format(totalNeto, "###0.00"))
 			comando.Parameters.AddWithValue("@TipoComprobante", facturaSAT.TipoComprobante)
 			comando.Parameters.AddWithValue("@FormaPago", IIf(facturaSAT.forma_pago Is Nothing, DBNull.Value, facturaSAT.forma_pago))
 			comando.Parameters.AddWithValue("@CPExpedicion", CP)
@@ -610,7 +605,7 @@ Partial Public Class Arrendamiento
 			'Guardar Emisor
 			existeRegistro = False
 			' The emitter row is written only when none exists for this Serie+Folio. An existing
-			' row is kept unchanged and is the one read at 684.
+			' row is kept unchanged and is the one read for the XML.
 			comando = New SqlCommand("select * from cfdiEmisor where Serie = @Serie And Folio = @Folio", conexion)
 			comando.Transaction = transaccion
 			comando.Parameters.AddWithValue("@Serie", facturaSAT.serie_factura)
@@ -717,7 +712,7 @@ Partial Public Class Arrendamiento
 
 					' A rate of 1 leaves TipoCambioSpecified False, which keeps XmlSerializer from
 					' writing the attribute. Other rates are written with four decimals.
-					If DataReader("TipoCambio") = 1 Then
+					If DataReader("TipoCambio") = TIPO_CAMBIO_DEFAULT Then
 						comp.TipoCambioSpecified = False
 						comp.TipoCambio = DataReader("TipoCambio")
 					Else
@@ -739,7 +734,6 @@ Partial Public Class Arrendamiento
 			comando.Transaction = transaccion
 			comando.Parameters.AddWithValue("@Serie", facturaSAT.serie_factura)
 			comando.Parameters.AddWithValue("@Folio", facturaSAT.folio_factura)
-			comando.Transaction = transaccion
 			' The inner reader opens while this one is still reading, which also needs
 			' MultipleActiveResultSets on the connection. The inner query is not filtered by
 			' relation, so every TipoRelacion gets all UUIDs of the invoice.
@@ -790,7 +784,7 @@ Partial Public Class Arrendamiento
 
 			Dim receptor = New ComprobanteReceptor
 			' The receptor RFC is refreshed from TbaCliente before being read, so the XML and the
-			' file names carry the customer's current RFC. 715 trims it and drops dashes.
+			' file names carry the customer's current RFC. The read below trims it and drops dashes.
 			comando = New SqlCommand(" UPDATE cfdiReceptor SET RFC = (SELECT RFC FROM TbaCliente WHERE IdCliente = cfdiReceptor.IdCliente) WHERE Serie = @Serie AND Folio = @Folio", conexion)
 			comando.Transaction = transaccion
 			comando.Parameters.AddWithValue("@Serie", facturaSAT.serie_factura)
@@ -883,14 +877,14 @@ Partial Public Class Arrendamiento
 
 							' CuentaPredial gets one entry only when the property key is
 							' non-empty; otherwise it is an empty array.
-							Dim CudePredial As New List(Of ComprobanteConceptoCuentaPredial)
+							Dim CuentaPredial As New List(Of ComprobanteConceptoCuentaPredial)
 							If DataReader("CuentaPredial") <> String.Empty Then
 								Dim cue = New ComprobanteConceptoCuentaPredial
 								cue.Numero = DataReader("CuentaPredial")
-								CudePredial.Add(cue)
+								CuentaPredial.Add(cue)
 							End If
 
-							conc.CuentaPredial = CudePredial.ToArray
+							conc.CuentaPredial = CuentaPredial.ToArray
 
 							impuConceptos.Retenciones = listimpRet.ToArray
 							impuConceptos.Traslados = listimptra.ToArray
@@ -948,14 +942,14 @@ Partial Public Class Arrendamiento
 							imptra.TipoFactor = "Tasa"
 							listimptra.Add(imptra)
 
-							Dim CudePredial As New List(Of ComprobanteConceptoCuentaPredial)
+							Dim CuentaPredial As New List(Of ComprobanteConceptoCuentaPredial)
 							If DataReader("CuentaPredial") <> String.Empty Then
 								Dim cue = New ComprobanteConceptoCuentaPredial
 								cue.Numero = DataReader("CuentaPredial")
-								CudePredial.Add(cue)
+								CuentaPredial.Add(cue)
 							End If
 
-							conc.CuentaPredial = CudePredial.ToArray
+							conc.CuentaPredial = CuentaPredial.ToArray
 
 							impuConceptos.Traslados = listimptra.ToArray
 
@@ -990,7 +984,7 @@ Partial Public Class Arrendamiento
 
 			comp.Impuestos = imp
 			' For tipo 1, TotalImpuestosTrasladados is replaced by the sum of cfdiTraslados. That
-			' equals the SUM(Importe1) used at 887, because both add the same concept rows.
+			' equals the SUM(Importe1) stored in cfdiTotalImpuestosTrasladados, because both add the same concept rows.
 			If facturaSAT.tipo_factura = 1 Then
 				'Retenciones
 				comando = New SqlCommand("Select Sum(Importe) as Retencion from cfdiRetenciones where folio = @Folio and Serie = @Serie", conexion)
@@ -1080,14 +1074,14 @@ Partial Public Class Arrendamiento
 				DataReader.Read()
 				' Dashes are removed from the receptor RFC and it is upper-cased before the
 				' extension is appended.
-				facturaSAT.archivo_CFD += Replace(Trim(DataReader("RFC")).ToString.ToUpper + ".XML", "-", "")
-				facturaSAT.archivo_PDF += Replace(Trim(DataReader("RFC")).ToString.ToUpper + ".PDF", "-", "")
-				facturaSAT.archivo_timbrar += Replace(Trim(DataReader("RFC")).ToString.ToUpper + ".XML", "-", "")
-				facturaSAT.archivo_errores += Replace(Trim(DataReader("RFC")).ToString.ToUpper + ".XML", "-", "")
+				facturaSAT.archivo_CFD += Replace(Trim(DataReader("RFC")).ToUpper + ".XML", "-", "")
+				facturaSAT.archivo_PDF += Replace(Trim(DataReader("RFC")).ToUpper + ".PDF", "-", "")
+				facturaSAT.archivo_timbrar += Replace(Trim(DataReader("RFC")).ToUpper + ".XML", "-", "")
+				facturaSAT.archivo_errores += Replace(Trim(DataReader("RFC")).ToUpper + ".XML", "-", "")
 			End Using
 
-			' The unsigned XML must be on disk first, because the XSLT at 995 reads the file, not
-			' comp. 1032 overwrites the same file once the seal is set.
+			' The unsigned XML must be on disk first, because the XSLT below reads the file, not
+			' comp. The second CrearXML40 overwrites the same file once the seal is set.
 			CrearXML40(facturaSAT.archivo_CFD, comp)
 
 			'Genera cadena original para la factura
@@ -1103,17 +1097,17 @@ Partial Public Class Arrendamiento
 			xsltd.Load(archivoXSLT)
 
 			Using writer As New StringWriter()
-				Using xmlWriter__1 As XmlWriter = XmlWriter.Create(writer, xsltd.OutputSettings)
-					xsltd.Transform(facturaSAT.archivo_CFD, xmlWriter__1)
+				Using xmlWriter As XmlWriter = XmlWriter.Create(writer, xsltd.OutputSettings)
+					xsltd.Transform(facturaSAT.archivo_CFD, xmlWriter)
 					Cadena_Original = writer.ToString()
 				End Using
 			End Using
 
 			'Obtiene Certificado y Llave privada
-			Dim keyPema As String = String.Empty
+			Dim rutaKey As String = String.Empty
 			Dim rutaCerti As String = String.Empty
-			Dim rutaLlavePrivadaa As String = String.Empty
-			Dim llavePriva As String = String.Empty
+			Dim rutaPassword As String = String.Empty
+			Dim password As String = String.Empty
 
 			'Rutas de firma
 			comando = New SqlCommand("select RutaCertificado, Rutakey, RutaLlavePrivada from TbaParametrosCer", conexion)
@@ -1121,10 +1115,10 @@ Partial Public Class Arrendamiento
 			Using DataReader = comando.ExecuteReader
 				DataReader.Read()
 				rutaCerti = DataReader("RutaCertificado")
-				keyPema = DataReader("Rutakey")
-				rutaLlavePrivadaa = DataReader("RutaLlavePrivada")
+				rutaKey = DataReader("Rutakey")
+				rutaPassword = DataReader("RutaLlavePrivada")
 			End Using
-			llavePriva = leeLlavePrivada(rutaLlavePrivadaa)
+			password = leeLlavePrivada(rutaPassword)
 
 			noCertificado = String.Empty
 			keyPem = String.Empty
@@ -1132,14 +1126,14 @@ Partial Public Class Arrendamiento
 			passLlave = String.Empty
 			Call SelloDigital.leerCER(rutaCerti, keyPem, rutaLlavePrivada, passLlave, noCertificado)
 
-			' The seal is computed over Cadena_Original, taken from the file written at 982. After
+			' The seal is computed over Cadena_Original, taken from the file written first. After
 			' that point, changing any comp field that the stylesheet copies into the chain would
 			' leave the seal not matching the final XML. Sello and Certificado themselves are not
 			' part of the chain.
 			comp.NoCertificado = noCertificado
 			Dim sello As New SelloDigital()
 			comp.Certificado = sello.Certificado(rutaCerti)
-			comp.Sello = sello.Sellar(Cadena_Original, keyPema, llavePriva)
+			comp.Sello = sello.Sellar(Cadena_Original, rutaKey, password)
 
 			facturaSAT.sello = comp.Sello
 			facturaSAT.CadOriginal = Cadena_Original
@@ -1239,7 +1233,7 @@ Partial Public Class Arrendamiento
 			comando.Parameters.AddWithValue("@Efecto", facturaSAT.TipoComprobante)
 			comando.Parameters.AddWithValue("@IdCliente", facturaSAT.idcliente)
 			comando.Parameters.AddWithValue("@Fecha", CDate(facturaSAT.fechaHora).Date)
-			comando.Parameters.AddWithValue("@IdFacturacion", IIf(facturaSAT.idfacturacion = 0, 0, facturaSAT.idfacturacion))
+			comando.Parameters.AddWithValue("@IdFacturacion", facturaSAT.idfacturacion)
 			comando.Parameters.AddWithValue("@ArchivoTimbrar", facturaSAT.archivo_timbrar)
 			comando.Parameters.AddWithValue("@ArchivoPDF", facturaSAT.archivo_PDF)
 			comando.Parameters.AddWithValue("@LeyendaComprobante", facturaSAT.leyendaComprobante)
@@ -1282,7 +1276,7 @@ Partial Public Class Arrendamiento
 
 			' FolioActual advances only here, after every other step has succeeded, so a rollback
 			' leaves the folio unused. Once FolioActual passes FolioFinal the series stops
-			' matching at 143. With FolioFinal 500, issuing folio 500 leaves 501 and the series is
+			' matching the serie and folio query. With FolioFinal 500, issuing folio 500 leaves 501 and the series is
 			' skipped.
 			comando = New SqlCommand("Update TbaParametrosSeries Set FolioActual = FolioActual + 1 " &
 									 " Where Serie = @Serie", conexion)
@@ -1294,14 +1288,14 @@ Partial Public Class Arrendamiento
 			comando.Transaction = transaccion
 			comando.ExecuteNonQuery()
 
-			' On success the method returns here, so 1177 runs only after a failure.
+			' On success the method returns here, so the Catch runs only after a failure.
 			transaccion.Commit()
 			conexion.Close()
 			Return facturaSAT
 
 		Catch ex As Exception
-			' Rollback undoes every row and the folio increment, but the XML file written at 982
-			' and 1032 stays on disk. The exception goes on to the caller once the connection is
+			' Rollback undoes every row and the folio increment, but the XML file written by
+			' CrearXML40 stays on disk. The exception goes on to the caller once the connection is
 			' closed.
 			If transaccion IsNot Nothing Then transaccion.Rollback()
 			conexion = SQLConexion.CerrarConexion

@@ -67,7 +67,7 @@ Partial Public Class Arrendamiento
                 ' An exchange rate of exactly 1 leaves TipoCambio unspecified, so the attribute is
                 ' omitted. Any other rate is written with four decimals, for example 17.25 becomes
                 ' "17.2500".
-                If data("TipoCambio") = 1 Then Comprobante.TipoCambioSpecified = False : Comprobante.TipoCambio = data("TipoCambio") Else Comprobante.TipoCambioSpecified = True : Comprobante.TipoCambio = Format(data("TipoCambio"), "##0.0000")
+                If data("TipoCambio") = TIPO_CAMBIO_DEFAULT Then Comprobante.TipoCambioSpecified = False : Comprobante.TipoCambio = data("TipoCambio") Else Comprobante.TipoCambioSpecified = True : Comprobante.TipoCambio = Format(data("TipoCambio"), "##0.0000")
                 Comprobante.Total = Format(CDbl(data("Total")), "###0.00")
                 Comprobante.TipoDeComprobante = data("TipoComprobante")
                 Comprobante.LugarExpedicion = data("LugarExpedicion")
@@ -81,7 +81,6 @@ Partial Public Class Arrendamiento
         cmd.Transaction = Transaccion
         cmd.Parameters.AddWithValue("@Serie", facturaSAT.serie_factura)
         cmd.Parameters.AddWithValue("@Folio", facturaSAT.folio_factura)
-        cmd.Transaction = Transaccion
         Using data As SqlDataReader = cmd.ExecuteReader
             If data.HasRows Then
                 While data.Read()
@@ -89,8 +88,8 @@ Partial Public Class Arrendamiento
                     Relacionado.TipoRelacion = data("TipoRelacion")
 
                     'Relacionados
-                    Dim Relacionados2 = New List(Of ComprobanteCfdiRelacionadosCfdiRelacionado)
-                    Dim Relacionado2 = New ComprobanteCfdiRelacionadosCfdiRelacionado
+                    Dim UUIDsRelacionados = New List(Of ComprobanteCfdiRelacionadosCfdiRelacionado)
+                    Dim UUIDRelacionado = New ComprobanteCfdiRelacionadosCfdiRelacionado
                     ' This query is not filtered by TipoRelacion. Every TipoRelacion row therefore
                     ' receives the full list of related UUIDs for this Serie/Folio.
                     cmd = New SqlCommand("select uuid as UUID_Relacionado from cfdiRelacionado WHERE Serie = @Serie AND Folio = @Folio", conexion)
@@ -100,11 +99,11 @@ Partial Public Class Arrendamiento
                     Using data2 As SqlDataReader = cmd.ExecuteReader
                         If data2.HasRows Then
                             While data2.Read()
-                                Relacionado2 = New ComprobanteCfdiRelacionadosCfdiRelacionado
-                                Relacionado2.UUID = data2("UUID_Relacionado")
-                                Relacionados2.Add(Relacionado2)
+                                UUIDRelacionado = New ComprobanteCfdiRelacionadosCfdiRelacionado
+                                UUIDRelacionado.UUID = data2("UUID_Relacionado")
+                                UUIDsRelacionados.Add(UUIDRelacionado)
                             End While
-                            Relacionado.CfdiRelacionado = Relacionados2.ToArray()
+                            Relacionado.CfdiRelacionado = UUIDsRelacionados.ToArray()
                         End If
                     End Using
 
@@ -306,7 +305,7 @@ Partial Public Class Arrendamiento
         End If
         'Impuestos
 
-        Dim Impuestos2 As New ComprobanteImpuestos
+        Dim ImpuestosComprobante As New ComprobanteImpuestos
         cmd = New SqlCommand(" Select isnull(TotalImpuestosTrasladados,0) as TotalImpuestosTrasladados From cfdiTotalImpuestosTrasladados WHERE Serie = @Serie And Folio = @Folio", conexion)
         cmd.Transaction = Transaccion
         cmd.Parameters.AddWithValue("@Serie", facturaSAT.serie_factura)
@@ -314,11 +313,11 @@ Partial Public Class Arrendamiento
         Using data As SqlDataReader = cmd.ExecuteReader
             If data.HasRows Then
                 data.Read()
-                If data("TotalImpuestosTrasladados") > 0 Then Impuestos2.TotalImpuestosTrasladados = Format(Math.Round(data("TotalImpuestosTrasladados"), 2), "###0.00")
+                If data("TotalImpuestosTrasladados") > 0 Then ImpuestosComprobante.TotalImpuestosTrasladados = Format(Math.Round(data("TotalImpuestosTrasladados"), 2), "###0.00")
             End If
         End Using
 
-        Comprobante.Impuestos = Impuestos2
+        Comprobante.Impuestos = ImpuestosComprobante
 
         If facturaSAT.tipo_factura = 1 Then
 
@@ -365,27 +364,27 @@ Partial Public Class Arrendamiento
         End If
 
         ' Header transfers are read for both invoice types, one per cfdiTraslados row.
-        Dim Traslados2 = New List(Of ComprobanteImpuestosTraslado)
+        Dim TrasladosComprobante = New List(Of ComprobanteImpuestosTraslado)
         cmd = New SqlCommand("Select Impuesto, TipoFactor, TasaOCuota, Importe, Base From cfdiTraslados WHERE Serie = @Serie And Folio = @Folio", conexion)
         cmd.Transaction = Transaccion
         cmd.Parameters.AddWithValue("@Serie", facturaSAT.serie_factura)
         cmd.Parameters.AddWithValue("@Folio", facturaSAT.folio_factura)
-        Dim Traslado2 As ComprobanteImpuestosTraslado
+        Dim TrasladoComprobante As ComprobanteImpuestosTraslado
         Using Data As SqlDataReader = cmd.ExecuteReader
             If Data.HasRows Then
                 Do While Data.Read
-                    Traslado2 = New ComprobanteImpuestosTraslado
-                    Traslado2.Importe = Data("Importe")
-                    Traslado2.TipoFactor = Data("TipoFactor")
+                    TrasladoComprobante = New ComprobanteImpuestosTraslado
+                    TrasladoComprobante.Importe = Data("Importe")
+                    TrasladoComprobante.TipoFactor = Data("TipoFactor")
                     ' Rates are written with six decimals, for example 0.16 becomes "0.160000".
-                    Traslado2.TasaOCuota = Format(CDec(Data("TasaOCuota")), "###0.000000")
-                    Traslado2.Impuesto = Data("Impuesto")
-                    Traslado2.Base = Format(CDec(Data("Base")), "###0.00")
-                    Traslados2.Add(Traslado2)
+                    TrasladoComprobante.TasaOCuota = Format(CDec(Data("TasaOCuota")), "###0.000000")
+                    TrasladoComprobante.Impuesto = Data("Impuesto")
+                    TrasladoComprobante.Base = Format(CDec(Data("Base")), "###0.00")
+                    TrasladosComprobante.Add(TrasladoComprobante)
                 Loop
             End If
         End Using
-        Comprobante.Impuestos.Traslados = Traslados2.ToArray()
+        Comprobante.Impuestos.Traslados = TrasladosComprobante.ToArray()
 
         ' Only the first row of Tbaparametros is read. Each route is concatenated directly with
         ' the file name, so it must end in a path separator.
@@ -408,16 +407,16 @@ Partial Public Class Arrendamiento
             data.Read()
             ' The receptor RFC is trimmed, upper-cased and stripped of dashes. The PDF name ends
             ' in ".PDF" and the other three in ".XML".
-            facturaSAT.archivo_CFD += Replace(Trim(data("RFC")).ToString.ToUpper + ".XML", "-", "")
-            facturaSAT.archivo_PDF += Replace(Trim(data("RFC")).ToString.ToUpper + ".PDF", "-", "")
-            facturaSAT.archivo_timbrar += Replace(Trim(data("RFC")).ToString.ToUpper + ".XML", "-", "")
-            facturaSAT.archivo_errores += Replace(Trim(data("RFC")).ToString.ToUpper + ".XML", "-", "")
+            facturaSAT.archivo_CFD += Replace(Trim(data("RFC")).ToUpper + ".XML", "-", "")
+            facturaSAT.archivo_PDF += Replace(Trim(data("RFC")).ToUpper + ".PDF", "-", "")
+            facturaSAT.archivo_timbrar += Replace(Trim(data("RFC")).ToUpper + ".XML", "-", "")
+            facturaSAT.archivo_errores += Replace(Trim(data("RFC")).ToUpper + ".XML", "-", "")
         End Using
 
         Dim CadenaOriginal As String = String.Empty
-        ' The XML is written to disk once before it is sealed, because the XSLT at 382 reads the
-        ' file, not the object. Sello and Certificado are still empty in this first file, and 417
-        ' rewrites the same path after they are set.
+        ' The XML is written to disk once before it is sealed, because the XSLT below reads the
+        ' file, not the object. Sello and Certificado are still empty in this first file, and the second
+        ' CrearXML40 rewrites the same path after they are set.
         CrearXML40(facturaSAT.archivo_CFD, Comprobante)
 
         ' This is a fixed local path, so the XSLT must exist at this location on every machine
@@ -458,7 +457,7 @@ Partial Public Class Arrendamiento
         Dim ParNoSerie As String = String.Empty
         SelloDigital.leerCER(ArchivoCer, Certificado, ParCertificado, ParNoSerie, NoCertificado)
 
-        ' The original chain at 382 was built from the file written with the NoCertificado stored
+        ' The original chain was built from the file written with the NoCertificado stored
         ' in cfdiComprobante. This line replaces it with the number read from the .cer, so the two
         ' must agree or the seal will not match the final XML.
         Comprobante.NoCertificado = NoCertificado
@@ -466,13 +465,13 @@ Partial Public Class Arrendamiento
         Dim objCertificado = New SelloDigital
         Comprobante.Certificado = objCertificado.Certificado(ArchivoCer)
         ' The seal covers the chain produced from the first file write, so any change to
-        ' Comprobante after 374 that the chain includes would invalidate it.
+        ' Comprobante after the first write that the chain includes would invalidate it.
         Comprobante.Sello = objCertificado.Sellar(CadenaOriginal, ArchivoKey, pwd)
         facturaSAT.sello = Comprobante.Sello
         facturaSAT.CadOriginal = CadenaOriginal
         facturaSAT.certificado = Comprobante.Certificado
         facturaSAT.numCertificado = Comprobante.NoCertificado
-        ' This second write overwrites the unsealed file from 374. The string it returns is kept
+        ' This second write overwrites the unsealed file of the first write. The string it returns is kept
         ' as the XML content.
         facturaSAT.cadena_xml = CrearXML40(facturaSAT.archivo_CFD, Comprobante)
 
