@@ -41,8 +41,8 @@ Partial Public Class Arrendamiento
                 End Using
             End Using
 
-            Dim LlrNamespace As String = "xmlns:cartaporte30=""http://www.sat.gob.mx/CartaPorte30"""
-            Dim NamespaceBegin As Integer = InStrRev(xml, LlrNamespace)
+            Dim DeclaracionNamespace As String = "xmlns:cartaporte30=""http://www.sat.gob.mx/CartaPorte30"""
+            Dim NamespaceBegin As Integer = InStrRev(xml, DeclaracionNamespace)
             ' InStrRev is 1-based, so subtracting 1 gives the 0-based start Remove expects. The 55
             ' characters are exactly the length of the cartaporte30 declaration: 19 for the name
             ' and equals sign, 2 for the quotes and 34 for the URI. The space before it stays in
@@ -50,8 +50,8 @@ Partial Public Class Arrendamiento
             ' Catch then passes the exception on, and no file is written.
             xml = xml.Remove(NamespaceBegin - 1, 55)
 
-            LlrNamespace = "xmlns:pago20=""http://www.sat.gob.mx/Pagos20"""
-            NamespaceBegin = InStrRev(xml, LlrNamespace)
+            DeclaracionNamespace = "xmlns:pago20=""http://www.sat.gob.mx/Pagos20"""
+            NamespaceBegin = InStrRev(xml, DeclaracionNamespace)
             ' The 44 characters are the pago20 declaration: 13 for the name and equals sign, 2 for
             ' the quotes and 29 for the URI. This step has the same throw-on-absent behaviour as
             ' the cartaporte30 removal.
@@ -68,7 +68,6 @@ Partial Public Class Arrendamiento
 
             Return xml
         Catch ex As Exception
-            Dim activity As String = ex.Message.ToString
             Throw
         End Try
 
@@ -123,7 +122,7 @@ Partial Public Class Arrendamiento
 
                 ' The file is moved only if it is at archivo_CFD; the error is logged and returned
                 ' either way.
-                If (System.IO.File.Exists(facturaSAT.archivo_CFD) = True) Then
+                If System.IO.File.Exists(facturaSAT.archivo_CFD) Then
                     ' File.Move throws if archivo_errores already exists. The Catch then logs that
                     ' exception message instead of the service error.
                     System.IO.File.Move(facturaSAT.archivo_CFD, facturaSAT.archivo_errores)
@@ -143,12 +142,12 @@ Partial Public Class Arrendamiento
                 escribir.Flush()
                 escribir.Close()
 
-                result = timbrar.acuseCFDI.codigoError.ToString & " " & timbrar.acuseCFDI.error.ToString
+                result = timbrar.acuseCFDI.codigoError.ToString & " " & timbrar.acuseCFDI.error
 
             Else
 
 
-                If (System.IO.File.Exists(facturaSAT.archivo_CFD) = True) Then
+                If System.IO.File.Exists(facturaSAT.archivo_CFD) Then
 
                     ' The stamped XML replaces the unstamped content before the move, so
                     ' archivo_timbrar holds the version LeeXML33 and LeeXML40 read.
@@ -163,10 +162,10 @@ Partial Public Class Arrendamiento
         Catch ex As Exception
             ' This Catch is reached by failures of the service call and of the file moves above.
             ' The move is attempted only if the file is still at archivo_CFD.
-            If (System.IO.File.Exists(facturaSAT.archivo_CFD) = True) Then
+            If System.IO.File.Exists(facturaSAT.archivo_CFD) Then
                 System.IO.File.Move(facturaSAT.archivo_CFD, facturaSAT.archivo_errores)
             End If
-            result = ex.Message.ToString
+            result = ex.Message
 
             Dim pathString As String = "C:\XML\Reportes\"
             If Not System.IO.Directory.Exists(pathString) Then
@@ -208,7 +207,7 @@ Partial Public Class Arrendamiento
         Dim Total As String = String.Empty
         Dim CadenaOriginalCOMPLETA As String = String.Empty
 
-        If (System.IO.File.Exists(facturaSAT.archivo_timbrar) = True) Then
+        If System.IO.File.Exists(facturaSAT.archivo_timbrar) Then
 
             Dim xmlTimbrado As XDocument = XDocument.Load(facturaSAT.archivo_timbrar)
 
@@ -246,8 +245,8 @@ Partial Public Class Arrendamiento
             command.Parameters.AddWithValue("@Serie", facturaSAT.serie_factura)
             command.Parameters.AddWithValue("@Folio", facturaSAT.folio_factura)
 
-            Using readerCLIE = command.ExecuteReader()
-                If readerCLIE.HasRows Then
+            Using reader = command.ExecuteReader()
+                If reader.HasRows Then
                     ExisteFactura = True
                 Else
                     ExisteFactura = False
@@ -322,7 +321,7 @@ Partial Public Class Arrendamiento
         Dim Total As String = String.Empty
         Dim CadenaOriginalCOMPLETA As String = String.Empty
 
-        If (System.IO.File.Exists(facturaSAT.archivo_timbrar) = True) Then
+        If System.IO.File.Exists(facturaSAT.archivo_timbrar) Then
 
             Dim xmlTimbrado As XDocument = XDocument.Load(facturaSAT.archivo_timbrar)
 
@@ -358,8 +357,8 @@ Partial Public Class Arrendamiento
             command.Parameters.AddWithValue("@Serie", facturaSAT.serie_factura)
             command.Parameters.AddWithValue("@Folio", facturaSAT.folio_factura)
 
-            Using readerCLIE = command.ExecuteReader()
-                If readerCLIE.HasRows Then
+            Using reader = command.ExecuteReader()
+                If reader.HasRows Then
                     ExisteFactura = True
                 Else
                     ExisteFactura = False

@@ -2,7 +2,6 @@ Imports System.Runtime.CompilerServices
 Imports System.ServiceModel
 Imports System.ServiceModel.Configuration
 Imports System.Xml.Serialization
-Imports Arrendamiento.ServicioTimbrado
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Imports Gma.QrCodeNet.Encoding
@@ -23,7 +22,7 @@ Partial Public Class Arrendamiento
     ''' </summary>
     Function ReimprimeFactura(facturaSAT As FacturaSAT)
         conexion = SQLConexion.AbrirConexion()
-        Dim xml_comprimido As String = String.Empty
+        Dim errorTimbrado As String = String.Empty
         Dim comandoSQL As New SqlClient.SqlCommand
         Dim transaccion As SqlClient.SqlTransaction = Nothing
         Dim RutaPDF As String = String.Empty
@@ -193,10 +192,10 @@ Partial Public Class Arrendamiento
                         ' GeneraXML shares the open transaction, so it reads the uncommitted
                         ' updates above.
                         GeneraXML(facturaSAT, transaccion, comandoSQL)
-TimabrarAgain:
-                        xml_comprimido = TimbrarXML_WS(facturaSAT)
+TimbrarAgain:
+                        errorTimbrado = TimbrarXML_WS(facturaSAT)
                         ' After a commit or rollback the transaction's Connection is Nothing, so a
-                        ' retry that jumps back to TimabrarAgain stamps again but skips this
+                        ' retry that jumps back to TimbrarAgain stamps again but skips this
                         ' second Commit.
                         If transaccion.Connection IsNot Nothing Then
                             transaccion.Commit()
@@ -254,9 +253,9 @@ ImprimePDF:
                     End Using
                 Else
                     Using msg As New FormMsgBox
-                        ' xml_comprimido holds the stamping service's reply. It stays empty when
+                        ' errorTimbrado holds the stamping service's reply. It stays empty when
                         ' stamping was skipped.
-                        msg.mensaje = "Error:  " & xml_comprimido
+                        msg.mensaje = "Error:  " & errorTimbrado
                         msg.titulo = "Factura sin timbrar ¿Desea reintentar? "
                         msg.solicitud = True
                         Dim respuesta As DialogResult = msg.ShowDialog
@@ -266,7 +265,7 @@ ImprimePDF:
                             If File.Exists(facturaSAT.archivo_errores) Then
                                 File.Move(facturaSAT.archivo_errores, facturaSAT.archivo_CFD)
                             End If
-                            GoTo TimabrarAgain
+                            GoTo TimbrarAgain
                         End If
 
                     End Using
@@ -280,7 +279,7 @@ ImprimePDF:
                 transaccion.Rollback()
             End If
             Using msg As New FormMsgBox
-                msg.mensaje = ex.Message.ToString
+                msg.mensaje = ex.Message
                 msg.titulo = "Mensaje"
                 msg.solicitud = False
                 msg.ShowDialog()

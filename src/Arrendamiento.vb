@@ -53,9 +53,9 @@ Partial Public Class Arrendamiento
         Return System.Text.RegularExpressions.Regex.Replace(Cadena, "\s+", " ")
     End Function
 
-    Sub ShowPHelpers(ByVal pShowing As Panel, ByVal Width As Integer, ByVal Heigth As Integer, ByVal CSWidth As Integer, ByVal CSHeigth As Integer, ByVal Addpanel As Panel)
-        pShowing.Size = New System.Drawing.Size(Width, Heigth)
-        pShowing.Location = New System.Drawing.Point((CSWidth / 2) - (pShowing.Width / 2), (CSHeigth / 2) - (pShowing.Height / 2))
+    Sub ShowPHelpers(ByVal pShowing As Panel, ByVal Width As Integer, ByVal Height As Integer, ByVal CSWidth As Integer, ByVal CSHeight As Integer, ByVal Addpanel As Panel)
+        pShowing.Size = New System.Drawing.Size(Width, Height)
+        pShowing.Location = New System.Drawing.Point((CSWidth / 2) - (pShowing.Width / 2), (CSHeight / 2) - (pShowing.Height / 2))
 
         pShowing.Anchor = AnchorStyles.None
         pShowing.BringToFront()
@@ -195,13 +195,13 @@ Partial Public Class Arrendamiento
 
 
                     Dim Bodybuilder As New BodyBuilder
-                    Dim repo As MimeEntity = Bodybuilder.Attachments.Add(ArchivoPDF)
+                    Dim adjunto As MimeEntity = Bodybuilder.Attachments.Add(ArchivoPDF)
 
-                    repo = Bodybuilder.Attachments.Add(ArchivoTimbrar)
-                    repo.ContentId = MimeUtils.GenerateMessageId()
+                    adjunto = Bodybuilder.Attachments.Add(ArchivoTimbrar)
+                    adjunto.ContentId = MimeUtils.GenerateMessageId()
 
                     'Puedo cambiar datos en el body
-                    Bodybuilder.HtmlBody = String.Format("ENVÍO DE FACTURAS ELECTRONICAS", repo.ContentId)
+                    Bodybuilder.HtmlBody = String.Format("ENVÍO DE FACTURAS ELECTRONICAS", adjunto.ContentId)
                     message.Body = Bodybuilder.ToMessageBody
 
 
@@ -223,7 +223,7 @@ Partial Public Class Arrendamiento
                 Else
                     If Not Problemas = "Correo" Then
                         Using mensaje As New FormMsgBox
-                            mensaje.mensaje = Problemas.ToString
+                            mensaje.mensaje = Problemas
                             mensaje.titulo = "Mensaje"
                             mensaje.solicitud = False
                             mensaje.ShowDialog()
@@ -242,7 +242,7 @@ Partial Public Class Arrendamiento
             End If
         Catch ex As Exception
             Using mensaje As New FormMsgBox
-                mensaje.mensaje = ex.Message.ToString
+                mensaje.mensaje = ex.Message
                 mensaje.titulo = "Mensaje"
                 mensaje.solicitud = False
                 mensaje.ShowDialog()
