@@ -22,7 +22,6 @@ Public Class FormFacturacion
         objArrendamiento.ComboBoxClientes(dropClientes)
         objArrendamiento.ComboBoxUSOCFDI(dropUSOCFDI)
         ' dropFormapago is filled by ComboBoxMetodoPago and dropMetodoPago by ComboBoxFormaPago.
-        ' The Handles clauses, not the method names, tie each handler below to its control.
         objArrendamiento.ComboBoxMetodoPago(dropFormapago)
         objArrendamiento.ComboBoxFormaPago(dropMetodoPago)
         objArrendamiento.ComboBoxSerieFacturas(dropSerie)
@@ -44,8 +43,8 @@ Public Class FormFacturacion
     ''' rectangles in red, so both must use the same geometry.
     ''' </summary>
     Private Sub pFacturacion_Paint(sender As Object, e As PaintEventArgs) Handles pFacturacion.Paint
-        Dim myLinearGradientBrush As Color = Color.FromArgb(CType(CType(155, Byte), Integer), CType(CType(155, Byte), Integer), CType(CType(155, Byte), Integer))
-        Using myBrush As New SolidBrush(myLinearGradientBrush)
+        Dim colorMarco As Color = Color.FromArgb(155, 155, 155)
+        Using myBrush As New SolidBrush(colorMarco)
             Using myPen As New Pen(myBrush)
 
                 e.Graphics.DrawRectangle(myPen, dropClientes.Left - 1, dropClientes.Top - 1, dropClientes.Width + 1, dropClientes.Height + 1)
@@ -79,12 +78,12 @@ Public Class FormFacturacion
             dropFormapago.Focus()
         End If
     End Sub
-    Private Sub dropMetodoPago_KeyDown(sender As Object, e As KeyEventArgs) Handles dropFormapago.KeyDown
+    Private Sub dropFormapago_KeyDown(sender As Object, e As KeyEventArgs) Handles dropFormapago.KeyDown
         If e.KeyCode = Keys.Enter Then
             dropMetodoPago.Focus()
         End If
     End Sub
-    Private Sub dropFormaPago_KeyDown(sender As Object, e As KeyEventArgs) Handles dropMetodoPago.KeyDown
+    Private Sub dropMetodoPago_KeyDown(sender As Object, e As KeyEventArgs) Handles dropMetodoPago.KeyDown
         If e.KeyCode = Keys.Enter Then
             If Globales.RECEPTOR = "OBRAS DEL VALLE" Then
                 dropMoneda.Focus()
@@ -155,7 +154,7 @@ Public Class FormFacturacion
             End If
         End If
     End Sub
-    Private Sub dropMetodoPago_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles dropFormapago.Validating
+    Private Sub dropFormapago_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles dropFormapago.Validating
         If dropFormapago.FindStringExact(dropFormapago.Text) < 0 Then
             If Not dropFormapago.Text = String.Empty Then
                 e.Cancel = True
@@ -168,7 +167,7 @@ Public Class FormFacturacion
             End If
         End If
     End Sub
-    Private Sub dropFormaPago_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles dropMetodoPago.Validating
+    Private Sub dropMetodoPago_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles dropMetodoPago.Validating
         If dropMetodoPago.FindStringExact(dropMetodoPago.Text) < 0 Then
             If Not dropMetodoPago.Text = String.Empty Then
                 e.Cancel = True
@@ -213,7 +212,7 @@ Public Class FormFacturacion
     ''' the edited row, and after Precio lands on Codigo Fiscal of the next row. By then a typed new
     ''' row is a row of its own.
     ''' </summary>
-    Private Sub gridPagos_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles gridFacturas.CellEndEdit
+    Private Sub gridFacturas_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles gridFacturas.CellEndEdit
         BeginInvoke(New Action(Of DataGridViewCellEventArgs)(AddressOf SiguienteCelda), e)
     End Sub
     Private Sub SiguienteCelda(e As DataGridViewCellEventArgs)
@@ -257,8 +256,7 @@ Public Class FormFacturacion
         ' Column 2 is Unidad, with suggestions taken from AutoCompleteCollectionUnidad.
         If gridFacturas.CurrentCell.ColumnIndex = 2 Then
             allowEditTextBox.CharacterCasing = CharacterCasing.Upper
-            Dim col_collection As New AutoCompleteStringCollection()
-            col_collection = CType(objArrendamiento.AutoCompleteCollectionUnidad(), AutoCompleteStringCollection)
+            Dim col_collection As AutoCompleteStringCollection = objArrendamiento.AutoCompleteCollectionUnidad()
             allowEditTextBox.AutoCompleteMode = AutoCompleteMode.SuggestAppend
             allowEditTextBox.AutoCompleteSource = AutoCompleteSource.CustomSource
             allowEditTextBox.AutoCompleteCustomSource = col_collection
@@ -293,11 +291,10 @@ Public Class FormFacturacion
     ''' value before the edit is refused.
     ''' </summary>
     Private Sub gridFacturas_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles gridFacturas.CellValidating
-        Dim headerText As String = e.FormattedValue.ToString()
-        Dim row = gridFacturas.CurrentRow
-        If Not headerText = String.Empty Then
+        Dim valor As String = e.FormattedValue.ToString()
+        If Not valor = String.Empty Then
             If gridFacturas.Columns(e.ColumnIndex).Name = "clCodigoFiscal" Then
-                If Not objArrendamiento.CodigofiscalExiste(headerText) Then
+                If Not objArrendamiento.CodigofiscalExiste(valor) Then
                     gridFacturas.CancelEdit()
                     e.Cancel = True
                     Using FormMsgBox As New FormMsgBox
@@ -418,7 +415,7 @@ Public Class FormFacturacion
                 ' Each pass sends objFacturaSAT for stamping. The loop ends only when FormTimbra
                 ' returns OK or the user declines a retry.
                 Do
-                    Dim TimbraBool = objArrendamiento.TimbrarXML_WS(objFacturaSAT)
+                    Dim errorTimbrado = objArrendamiento.TimbrarXML_WS(objFacturaSAT)
                     Using FormTimbra As New FormTimbra
                         FormTimbra.archivo_timbrar = objFacturaSAT.archivo_timbrar
                         Dim result As DialogResult = FormTimbra.ShowDialog()
@@ -462,7 +459,7 @@ Public Class FormFacturacion
                             Exit Do
                         Else
                             Using FormMsgBox As New FormMsgBox
-                                FormMsgBox.mensaje = "Error:  " + TimbraBool
+                                FormMsgBox.mensaje = "Error:  " + errorTimbrado
                                 FormMsgBox.titulo = "Factura sin timbrar ¿Desea reintentar? "
                                 FormMsgBox.solicitud = True
                                 Dim r = FormMsgBox.ShowDialog()
@@ -509,18 +506,18 @@ Public Class FormFacturacion
     ''' outlines are drawn straight on the panel and are replaced on the next Paint.
     ''' </summary>
     Public Function ValidaCampos()
-        Dim myLinearGradientBrush As Color = Color.Red
+        Dim colorMarco As Color = Color.Red
         ValidaCampos = True
         If dropClientes.SelectedIndex = -1 Then
             ValidaCampos = False
-            Using myBrush As New SolidBrush(myLinearGradientBrush)
+            Using myBrush As New SolidBrush(colorMarco)
                 Using myPen As New Pen(myBrush)
                     pFacturacion.CreateGraphics.DrawRectangle(myPen, dropClientes.Left - 1, dropClientes.Top - 1, dropClientes.Width + 1, dropClientes.Height + 1) 'Dibuja al imput evento
                 End Using
             End Using
         Else
-            myLinearGradientBrush = Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
-            Using myBrush As New SolidBrush(myLinearGradientBrush)
+            colorMarco = Color.FromArgb(240, 240, 240)
+            Using myBrush As New SolidBrush(colorMarco)
                 Using myPen As New Pen(myBrush)
                     pFacturacion.CreateGraphics.DrawRectangle(myPen, dropClientes.Left - 1, dropClientes.Top - 1, dropClientes.Width + 1, dropClientes.Height + 1) 'Dibuja al imput evento
                 End Using
@@ -528,15 +525,15 @@ Public Class FormFacturacion
         End If
         If dropCondicion.SelectedIndex = -1 Then
             ValidaCampos = False
-            myLinearGradientBrush = Color.Red
-            Using myBrush As New SolidBrush(myLinearGradientBrush)
+            colorMarco = Color.Red
+            Using myBrush As New SolidBrush(colorMarco)
                 Using myPen As New Pen(myBrush)
                     pFacturacion.CreateGraphics.DrawRectangle(myPen, dropCondicion.Left - 1, dropCondicion.Top - 1, dropCondicion.Width + 1, dropCondicion.Height + 1) 'Dibuja al imput evento
                 End Using
             End Using
         Else
-            myLinearGradientBrush = Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
-            Using myBrush As New SolidBrush(myLinearGradientBrush)
+            colorMarco = Color.FromArgb(240, 240, 240)
+            Using myBrush As New SolidBrush(colorMarco)
                 Using myPen As New Pen(myBrush)
                     pFacturacion.CreateGraphics.DrawRectangle(myPen, dropCondicion.Left - 1, dropCondicion.Top - 1, dropCondicion.Width + 1, dropCondicion.Height + 1) 'Dibuja al imput evento
                 End Using
@@ -544,15 +541,15 @@ Public Class FormFacturacion
         End If
         If dropUSOCFDI.SelectedIndex = -1 Then
             ValidaCampos = False
-            myLinearGradientBrush = Color.Red
-            Using myBrush As New SolidBrush(myLinearGradientBrush)
+            colorMarco = Color.Red
+            Using myBrush As New SolidBrush(colorMarco)
                 Using myPen As New Pen(myBrush)
                     pFacturacion.CreateGraphics.DrawRectangle(myPen, dropUSOCFDI.Left - 1, dropUSOCFDI.Top - 1, dropUSOCFDI.Width + 1, dropUSOCFDI.Height + 1) 'Dibuja al imput evento
                 End Using
             End Using
         Else
-            myLinearGradientBrush = Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
-            Using myBrush As New SolidBrush(myLinearGradientBrush)
+            colorMarco = Color.FromArgb(240, 240, 240)
+            Using myBrush As New SolidBrush(colorMarco)
                 Using myPen As New Pen(myBrush)
                     pFacturacion.CreateGraphics.DrawRectangle(myPen, dropUSOCFDI.Left - 1, dropUSOCFDI.Top - 1, dropUSOCFDI.Width + 1, dropUSOCFDI.Height + 1) 'Dibuja al imput evento
                 End Using
@@ -560,15 +557,15 @@ Public Class FormFacturacion
         End If
         If dropFormapago.SelectedIndex = -1 Then
             ValidaCampos = False
-            myLinearGradientBrush = Color.Red
-            Using myBrush As New SolidBrush(myLinearGradientBrush)
+            colorMarco = Color.Red
+            Using myBrush As New SolidBrush(colorMarco)
                 Using myPen As New Pen(myBrush)
                     pFacturacion.CreateGraphics.DrawRectangle(myPen, dropFormapago.Left - 1, dropFormapago.Top - 1, dropFormapago.Width + 1, dropFormapago.Height + 1) 'Dibuja al imput evento
                 End Using
             End Using
         Else
-            myLinearGradientBrush = Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
-            Using myBrush As New SolidBrush(myLinearGradientBrush)
+            colorMarco = Color.FromArgb(240, 240, 240)
+            Using myBrush As New SolidBrush(colorMarco)
                 Using myPen As New Pen(myBrush)
                     pFacturacion.CreateGraphics.DrawRectangle(myPen, dropFormapago.Left - 1, dropFormapago.Top - 1, dropFormapago.Width + 1, dropFormapago.Height + 1) 'Dibuja al imput evento
                 End Using
@@ -576,15 +573,15 @@ Public Class FormFacturacion
         End If
         If dropMetodoPago.SelectedIndex = -1 Then
             ValidaCampos = False
-            myLinearGradientBrush = Color.Red
-            Using myBrush As New SolidBrush(myLinearGradientBrush)
+            colorMarco = Color.Red
+            Using myBrush As New SolidBrush(colorMarco)
                 Using myPen As New Pen(myBrush)
                     pFacturacion.CreateGraphics.DrawRectangle(myPen, dropMetodoPago.Left - 1, dropMetodoPago.Top - 1, dropMetodoPago.Width + 1, dropMetodoPago.Height + 1) 'Dibuja al imput evento
                 End Using
             End Using
         Else
-            myLinearGradientBrush = Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
-            Using myBrush As New SolidBrush(myLinearGradientBrush)
+            colorMarco = Color.FromArgb(240, 240, 240)
+            Using myBrush As New SolidBrush(colorMarco)
                 Using myPen As New Pen(myBrush)
                     pFacturacion.CreateGraphics.DrawRectangle(myPen, dropMetodoPago.Left - 1, dropMetodoPago.Top - 1, dropMetodoPago.Width + 1, dropMetodoPago.Height + 1) 'Dibuja al imput evento
                 End Using
@@ -593,15 +590,15 @@ Public Class FormFacturacion
         If Not Globales.RECEPTOR = "OBRAS DEL VALLE" Then
             If dropInmueble.SelectedIndex = -1 Then
                 ValidaCampos = False
-                myLinearGradientBrush = Color.Red
-                Using myBrush As New SolidBrush(myLinearGradientBrush)
+                colorMarco = Color.Red
+                Using myBrush As New SolidBrush(colorMarco)
                     Using myPen As New Pen(myBrush)
                         pFacturacion.CreateGraphics.DrawRectangle(myPen, dropInmueble.Left - 1, dropInmueble.Top - 1, dropInmueble.Width + 1, dropInmueble.Height + 1) 'Dibuja al imput evento
                     End Using
                 End Using
             Else
-                myLinearGradientBrush = Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
-                Using myBrush As New SolidBrush(myLinearGradientBrush)
+                colorMarco = Color.FromArgb(240, 240, 240)
+                Using myBrush As New SolidBrush(colorMarco)
                     Using myPen As New Pen(myBrush)
                         pFacturacion.CreateGraphics.DrawRectangle(myPen, dropInmueble.Left - 1, dropInmueble.Top - 1, dropInmueble.Width + 1, dropInmueble.Height + 1) 'Dibuja al imput evento
                     End Using
@@ -610,15 +607,15 @@ Public Class FormFacturacion
         End If
         If dropMoneda.SelectedIndex = -1 Then
             ValidaCampos = False
-            myLinearGradientBrush = Color.Red
-            Using myBrush As New SolidBrush(myLinearGradientBrush)
+            colorMarco = Color.Red
+            Using myBrush As New SolidBrush(colorMarco)
                 Using myPen As New Pen(myBrush)
                     pFacturacion.CreateGraphics.DrawRectangle(myPen, dropMoneda.Left - 1, dropMoneda.Top - 1, dropMoneda.Width + 1, dropMoneda.Height + 1) 'Dibuja al imput evento
                 End Using
             End Using
         Else
-            myLinearGradientBrush = Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
-            Using myBrush As New SolidBrush(myLinearGradientBrush)
+            colorMarco = Color.FromArgb(240, 240, 240)
+            Using myBrush As New SolidBrush(colorMarco)
                 Using myPen As New Pen(myBrush)
                     pFacturacion.CreateGraphics.DrawRectangle(myPen, dropMoneda.Left - 1, dropMoneda.Top - 1, dropMoneda.Width + 1, dropMoneda.Height + 1) 'Dibuja al imput evento
                 End Using
@@ -627,15 +624,15 @@ Public Class FormFacturacion
         ' Only presence is checked here. The text is not parsed as a number.
         If txtTC.Text Is String.Empty OrElse String.IsNullOrWhiteSpace(txtTC.Text) Then
             ValidaCampos = False
-            myLinearGradientBrush = Color.Red
-            Using myBrush As New SolidBrush(myLinearGradientBrush)
+            colorMarco = Color.Red
+            Using myBrush As New SolidBrush(colorMarco)
                 Using myPen As New Pen(myBrush)
                     pFacturacion.CreateGraphics.DrawRectangle(myPen, txtTC.Left - 1, txtTC.Top - 1, txtTC.Width + 1, txtTC.Height + 1) 'Dibuja al imput evento
                 End Using
             End Using
         Else
-            myLinearGradientBrush = Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
-            Using myBrush As New SolidBrush(myLinearGradientBrush)
+            colorMarco = Color.FromArgb(240, 240, 240)
+            Using myBrush As New SolidBrush(colorMarco)
                 Using myPen As New Pen(myBrush)
                     pFacturacion.CreateGraphics.DrawRectangle(myPen, txtTC.Left - 1, txtTC.Top - 1, txtTC.Width + 1, txtTC.Height + 1) 'Dibuja al imput evento
                 End Using
@@ -701,7 +698,6 @@ Public Class FormFacturacion
     ''' Cantidad_KeyPress.
     ''' </summary>
     Private Sub txtTC_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtTC.KeyPress
-        Dim obj As TextBox = TryCast(sender, TextBox)
         If Char.IsDigit(e.KeyChar) Then
             e.Handled = False
         ElseIf Char.IsControl(e.KeyChar) Then
@@ -730,7 +726,7 @@ Public Class FormFacturacion
         dropMetodoPago.SelectedIndex = -1
         dropInmueble.SelectedIndex = -1
         dropMoneda.SelectedIndex = -1
-        txtTC.Text = 1
+        txtTC.Text = TIPO_CAMBIO_DEFAULT
         Lbl_RENTA.Text = Format(0, "##,##0.00")
         Lbl_IVA.Text = Format(0, "##,##0.00")
         Lbl_SUBTOTAL.Text = Format(0, "##,##0.00")

@@ -72,7 +72,7 @@ Public Class FormInmueble
     ''' A successful add clears the new flag, so another click adds nothing. The edit flag stays set,
     ''' so another click repeats the same edit.
     ''' </summary>
-    Private Sub BtnGuardar_Click_1(sender As Object, e As EventArgs) Handles BtnGuardar.Click
+    Private Sub BtnGuardar_Click(sender As Object, e As EventArgs) Handles BtnGuardar.Click
 
         ' IsNullOrWhiteSpace also rejects Nothing and text made only of spaces.
         If txtClave.Text IsNot String.Empty AndAlso Not String.IsNullOrWhiteSpace(txtClave.Text) Then

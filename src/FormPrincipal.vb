@@ -84,7 +84,7 @@ Public Class FormPrincipal
     Sub AjustarFormulario()
         Select Case WindowState
             Case FormWindowState.Maximized
-                Me.Padding = New System.Windows.Forms.Padding(4, 4, 4, 0)
+                Me.Padding = New System.Windows.Forms.Padding(borderSize, borderSize, borderSize, 0)
             Case FormWindowState.Normal
                 If (Me.Padding.Top <> borderSize) Then _
                 Me.Padding = New System.Windows.Forms.Padding(borderSize)
@@ -234,7 +234,7 @@ Public Class FormPrincipal
             End Using
         End If
     End Sub
-    Private Sub BtnGenera_Click(sender As Object, e As EventArgs) Handles BtnReportes.Click
+    Private Sub BtnReportes_Click(sender As Object, e As EventArgs) Handles BtnReportes.Click
         If USUARIO_LOGUEADO Then
             SubMenuReportes.Show(BtnReportes, 0, BtnReportes.Height + 1)
         End If

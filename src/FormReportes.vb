@@ -79,7 +79,7 @@ Public Class FormReportes
                         ' Export errors are caught here and shown in FormMsgBox, and loading
                         ' carries on. Only errors outside this inner Try reach the MsgBox at the
                         ' end of Load.
-                        Using form As New FormMsgBox With {.mensaje = ex.Message.ToString, .titulo = "Mensaje", .solicitud = False}
+                        Using form As New FormMsgBox With {.mensaje = ex.Message, .titulo = "Mensaje", .solicitud = False}
                             form.ShowDialog()
                         End Using
                     End Try
@@ -114,7 +114,7 @@ Public Class FormReportes
                         reportPrev.Export()
 
                     Catch ex As Exception
-                        Using form As New FormMsgBox With {.mensaje = ex.Message.ToString, .titulo = "Mensaje", .solicitud = False}
+                        Using form As New FormMsgBox With {.mensaje = ex.Message, .titulo = "Mensaje", .solicitud = False}
                             form.ShowDialog()
                         End Using
                     End Try
@@ -148,7 +148,7 @@ Public Class FormReportes
                         reportPrev.Export()
 
                     Catch ex As Exception
-                        Using form As New FormMsgBox With {.mensaje = ex.Message.ToString, .titulo = "Mensaje", .solicitud = False}
+                        Using form As New FormMsgBox With {.mensaje = ex.Message, .titulo = "Mensaje", .solicitud = False}
                             form.ShowDialog()
                         End Using
                     End Try
@@ -183,7 +183,7 @@ Public Class FormReportes
                         reportPrev.Export()
 
                     Catch ex As Exception
-                        Using form As New FormMsgBox With {.mensaje = ex.Message.ToString, .titulo = "Mensaje", .solicitud = False}
+                        Using form As New FormMsgBox With {.mensaje = ex.Message, .titulo = "Mensaje", .solicitud = False}
                             form.ShowDialog()
                         End Using
                     End Try
@@ -217,7 +217,7 @@ Public Class FormReportes
                         reportPrev.Export()
 
                     Catch ex As Exception
-                        Using form As New FormMsgBox With {.mensaje = ex.Message.ToString, .titulo = "Mensaje", .solicitud = False}
+                        Using form As New FormMsgBox With {.mensaje = ex.Message, .titulo = "Mensaje", .solicitud = False}
                             form.ShowDialog()
                         End Using
                     End Try
@@ -315,7 +315,7 @@ Public Class FormReportes
         Catch ex As Exception
             ' Any failure while building a report, outside the export, ends up here and leaves the
             ' viewer without a report source.
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
 
     End Sub
