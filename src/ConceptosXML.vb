@@ -50,7 +50,7 @@ Public Class ConceptosXML
 	''' idComanda comes before ClaveCatastral, which is the reverse of the field order. Until this
 	''' runs, the Decimal fields are 0 and the String fields are Nothing.
 	''' </summary>
-	Public Sub i(claveProdServ As String, noIdentificacion As String, cantidad As Decimal, claveUnidad As String, unidad As String,
+	Public Sub Asignar(claveProdServ As String, noIdentificacion As String, cantidad As Decimal, claveUnidad As String, unidad As String,
 				 descripcion As String, valorUnitario As Decimal, importe As Decimal, descuento As Decimal, base As Decimal, impuesto As String,
 				 tipoFactor As String, tasaOCuota As Decimal, impuestoImporte As Decimal, numeroPedimento As String, cuentaPredial As String,
 				 base3 As Decimal, impuesto3 As String, tipoFactor3 As String, tasaOCuota3 As Decimal, impuestoImporte3 As Decimal, numeroPedimento3 As String, cuentaPredial3 As String,

@@ -36,7 +36,4 @@ Module Globales
 
     Public RECEPTOR = "JUANA PEREZ"
     Public USUARIO_LOGUEADO As Object = False
-    Sub k()
-
-    End Sub
 End Module
