@@ -523,7 +523,7 @@ Partial Public Class Arrendamiento
 
     End Function
 
-    Function AddUUIDCancelado(ByVal GridUUiD As DataGridView, ByVal serie As String, ByVal folio As String)
+    Function AddUUIDCancelado(ByVal gridUUID As DataGridView, ByVal serie As String, ByVal folio As String)
         conexion = SQLConexion.AbrirConexion
         Dim Flag As Boolean = False
         Dim cmd As New SqlCommand("Select UUID
@@ -537,7 +537,7 @@ Partial Public Class Arrendamiento
         Using data As SqlDataReader = cmd.ExecuteReader
             If data.HasRows Then
                 data.Read()
-                GridUUiD.Rows.Add(folio, data("UUID"))
+                gridUUID.Rows.Add(folio, data("UUID"))
                 Flag = True
             Else
                 Flag = False

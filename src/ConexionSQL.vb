@@ -7,8 +7,8 @@ Public Class ConexionSQL
 	''' can therefore close only the latest.
 	''' </summary>
 	Public Function AbrirConexion()
-		Dim servidor As String = ("Data Source=" + Globales.SERVER + ";Initial Catalog=" + Globales.BASE_DATOS + ";Persist Security Info=True;User ID=sa;Password=<PASSWORD>; MultipleActiveResultSets=True")
-		cn = New System.Data.SqlClient.SqlConnection(servidor)
+		Dim cadenaConexion As String = ("Data Source=" + Globales.SERVER + ";Initial Catalog=" + Globales.BASE_DATOS + ";Persist Security Info=True;User ID=sa;Password=<PASSWORD>; MultipleActiveResultSets=True")
+		cn = New System.Data.SqlClient.SqlConnection(cadenaConexion)
 		If cn.State = ConnectionState.Closed Then
 			cn.Open()
 		End If

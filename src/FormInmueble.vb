@@ -4,11 +4,10 @@ Public Class FormInmueble
     Dim Clave As String
     Dim Domicilio As String
     ''' <summary>
-    ''' Declared As Object but holds a Boolean, so "If nuevo" depends on late-bound conversion. With
-    ''' both flags False, Guardar validates and then saves nothing.
+    ''' With both flags False, Guardar validates and then saves nothing.
     ''' </summary>
-    Dim nuevo As Object = False
-    Dim editar As Object = False
+    Dim nuevo As Boolean = False
+    Dim editar As Boolean = False
 
     Private Sub FormInmueble_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         datosArrendamiento.listaInmuebles(gridInmuebles)

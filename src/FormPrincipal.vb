@@ -16,7 +16,7 @@ Public Class FormPrincipal
         FormBorderStyle = FormBorderStyle.Sizable
         Me.Size = designSize
     End Sub
-    Private designSize As Object, formSize As Size
+    Private designSize As Size, formSize As Size
     Protected Overrides Sub WndProc(ByRef m As Message)
         ' 132 is WM_NCHITTEST. The default result is taken first, and only a client-area result is
         ' replaced with an edge or corner code, so a 10-pixel band inside the borderless window

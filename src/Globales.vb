@@ -25,15 +25,12 @@ Module Globales
             _idusuario = Value
         End Set
     End Property
-    ''' <summary>
-    ''' These fields have no As clause, so they are typed Object.
-    ''' </summary>
-    Public SERVER = "generico"
-    Public BASE_DATOS = "arrendamientoHP"
+    Public SERVER As String = "generico"
+    Public BASE_DATOS As String = "arrendamientoHP"
     Public Const USUARIO_SQL As String = "sa"
     Public Const CONTRASEÑA As String = "<SQL_PASSWORD>"
     Public Const TIPO_CAMBIO_DEFAULT As Integer = 1
 
-    Public RECEPTOR = "JUANA PEREZ"
-    Public USUARIO_LOGUEADO As Object = False
+    Public RECEPTOR As String = "JUANA PEREZ"
+    Public USUARIO_LOGUEADO As Boolean = False
 End Module
